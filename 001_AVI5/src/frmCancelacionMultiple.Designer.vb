@@ -1,0 +1,53 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmCancelacionMultiple
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCancelacionMultiple))
+        Me.UcCancelacionMultiple1 = New aviCancelarFactura.ucCancelacionMultiple()
+        Me.SuspendLayout()
+        '
+        'UcCancelacionMultiple1
+        '
+        Me.UcCancelacionMultiple1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.UcCancelacionMultiple1.Location = New System.Drawing.Point(0, 0)
+        Me.UcCancelacionMultiple1.Name = "UcCancelacionMultiple1"
+        Me.UcCancelacionMultiple1.Size = New System.Drawing.Size(722, 469)
+        Me.UcCancelacionMultiple1.TabIndex = 0
+        '
+        'frmCancelacionMultiple
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(720, 468)
+        Me.Controls.Add(Me.UcCancelacionMultiple1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmCancelacionMultiple"
+        Me.Text = "Cancelación Multiple"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents UcCancelacionMultiple1 As aviCancelarFactura.ucCancelacionMultiple
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Hosts the bank maintenance control; all behavior comes from that control.
+''' </summary>
+Public Class frmMantBancos
+
+End Class

@@ -1,0 +1,56 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmMantCajas
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMantCajas))
+        Me.UcCajas1 = New aviCajas.ucCajas()
+        Me.SuspendLayout()
+        '
+        'UcCajas1
+        '
+        Me.UcCajas1.Almacen = 0
+        Me.UcCajas1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.UcCajas1.BaseDeDatos = ""
+        Me.UcCajas1.Location = New System.Drawing.Point(0, 0)
+        Me.UcCajas1.Name = "UcCajas1"
+        Me.UcCajas1.NombreDeUsuario = ""
+        Me.UcCajas1.Servidor = ""
+        Me.UcCajas1.Size = New System.Drawing.Size(462, 571)
+        Me.UcCajas1.TabIndex = 0
+        '
+        'frmMantCajas
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(464, 565)
+        Me.Controls.Add(Me.UcCajas1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmMantCajas"
+        Me.Text = "Catálogo de Cajas"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents UcCajas1 As aviCajas.ucCajas
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' This form handles no editor event; the designer part defines all behavior.
+''' </summary>
+Public Class frmMantPorcGenerales
+
+End Class

@@ -1,0 +1,56 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmMantTallas
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMantTallas))
+        Me.UcTallas1 = New aviTallas.ucTallas()
+        Me.SuspendLayout()
+        '
+        'UcTallas1
+        '
+        Me.UcTallas1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.UcTallas1.BaseDeDatos = Nothing
+        Me.UcTallas1.Location = New System.Drawing.Point(0, 0)
+        Me.UcTallas1.Name = "UcTallas1"
+        Me.UcTallas1.NombreDeUsuario = ""
+        Me.UcTallas1.Servidor = Nothing
+        Me.UcTallas1.Size = New System.Drawing.Size(386, 173)
+        Me.UcTallas1.TabIndex = 0
+        '
+        'frmMantTallas
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(387, 171)
+        Me.Controls.Add(Me.UcTallas1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmMantTallas"
+        Me.Text = "Catálogo de Tallas"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents UcTallas1 As aviTallas.ucTallas
+End Class

@@ -1,0 +1,52 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmPaginaWeb
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPaginaWeb))
+        Me.UcPaginaWeb1 = New aviPaginaWeb.ucPaginaWeb()
+        Me.SuspendLayout()
+        '
+        'UcPaginaWeb1
+        '
+        Me.UcPaginaWeb1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.UcPaginaWeb1.Location = New System.Drawing.Point(0, 0)
+        Me.UcPaginaWeb1.Name = "UcPaginaWeb1"
+        Me.UcPaginaWeb1.Size = New System.Drawing.Size(984, 558)
+        Me.UcPaginaWeb1.TabIndex = 0
+        '
+        'frmPaginaWeb
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(984, 556)
+        Me.Controls.Add(Me.UcPaginaWeb1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmPaginaWeb"
+        Me.Text = "Configuración Página Web"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents UcPaginaWeb1 As aviPaginaWeb.ucPaginaWeb
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Only hosts the reprint panel, docked to fill, so it follows every resize.
+''' </summary>
+Public Class frmReimprimirVenta
+
+End Class

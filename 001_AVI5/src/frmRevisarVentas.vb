@@ -1,0 +1,6 @@
+''' <summary>
+''' The panel is docked to fill, so it resizes with the window.
+''' </summary>
+Public Class frmRevisarVentas
+
+End Class

@@ -1,0 +1,51 @@
+Partial Class mdiAVI5
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents AlmRepUDMedida As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents AlmRepColores As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents AlmRepTallas As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents AlmRepCajas As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents AlmRepMembretes As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents AlmRepLeyendas As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdProdCatalogo As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdRepProductos As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdRepLDPrecios As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdRepExistencias As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdEstVPMes As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdEstMayMovimiento As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdExiKardex As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdExiAjustes As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdInvNuevo As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdInvCaptura As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdInvVerificacion As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdInvAplicacion As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents ProdInvReporte As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasCotCotizar As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasVtasACaja As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasVtasOCaja As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasVtasCCaja As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasVtasCorte As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasRepVDiarias As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasRepUPVentas As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasRepCPVentas As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasNDCGNota As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasNDCReporte As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasVDCGVale As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasVDCReporte As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasFacFacturar As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasFacRDFacturacion As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents VtasFacCFactura As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerProvCatalogo As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerProvCPPagar As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerProvGPedido As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerProvDevoluciones As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerProvReporteDeCompras As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerCliCatalogo As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerCliGOEmpresas As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerCliSClientes As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerCliCPCobrar As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerCliEDCuenta As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerCliReportes As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerBanCatalogo As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents TerBanTDMoneda As C1.Win.C1Ribbon.RibbonButton
+End Class
