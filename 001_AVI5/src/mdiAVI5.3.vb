@@ -1,7 +1,7 @@
 Partial Public Class mdiAVI5
     Inherits System.Windows.Forms.Form
 
-    Private Sub mdiAVI5_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mdiAVI5_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Iniciando el Sistema
         frmIntro.Show()
         frmIntro.BringToFront()

@@ -270,7 +270,7 @@ Partial Public Class mdiAVI5
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub mdiAVI5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub mdiAVI5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' KeyData includes every modifier, so only the exact Ctrl+letter combination matches. For
         ' example, Ctrl+Shift+A runs nothing. The KeyEventArgs is passed on as the click handler's
         ' EventArgs.

@@ -1,0 +1,8 @@
+Public Class frmCaja
+    Inherits frmHospedaControl
+    Friend WithEvents UcCaja1 As New clsVentas.ucCaja
+
+    Public Sub New()
+        Hospeda(UcCaja1, "Caja")
+    End Sub
+End Class

@@ -1,0 +1,7 @@
+Namespace aviAutGruposYUsuarios
+
+    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    Public Class ucAutGruposYUsuarios
+        Inherits clsProcGenerales.ucBase
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace aviDepartamentos
+
+    ' Editor de registro del catalogo. Pendiente: lo llena el issue 5 (Catalogos).
+    Public Class ucDepartamentos
+        Inherits clsProcGenerales.ucEditorBase
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace aviLeyendas
+
+    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    Public Class ucLeyendas
+        Inherits clsProcGenerales.ucBase
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace aviMantProveedores
+
+    ' Editor de registro del catalogo. Pendiente: lo llena el issue 5 (Catalogos).
+    Public Class ucMantProveedores
+        Inherits clsProcGenerales.ucEditorBase
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace aviMembretes
+
+    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    Public Class ucMembretes
+        Inherits clsProcGenerales.ucBase
+    End Class
+End Namespace

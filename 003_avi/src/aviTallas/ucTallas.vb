@@ -1,0 +1,7 @@
+Namespace aviTallas
+
+    ' Editor de registro del catalogo. Pendiente: lo llena el issue 5 (Catalogos).
+    Public Class ucTallas
+        Inherits clsProcGenerales.ucEditorBase
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace aviUnidadesDeMedida
+
+    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    Public Class ucUnidadesDeMedida
+        Inherits clsProcGenerales.ucBase
+    End Class
+End Namespace

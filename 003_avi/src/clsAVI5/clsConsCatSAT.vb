@@ -1,0 +1,12 @@
+Imports System.Data.SqlClient
+
+Namespace clsAVI5
+
+    Public Class clsConsCatSAT
+
+        Public Function ObtenerPaises(ByVal BaseDeDatos As String, ByVal Servidor As String) As SqlDataReader
+            ' Pendiente: lo llena el issue 4 (Login y arranque).
+            Return Nothing
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,33 @@
+Imports System.Data.SqlClient
+
+Namespace clsProcGenerales
+
+    ' Procedimientos generales de captura que comparten las formas.
+    Public Class clsProcGenerales
+
+        ' Regresa la tecla si es un digito o una tecla de control (retroceso, Enter...); si no, 0.
+        ' Con PermitirPunto tambien acepta el punto decimal.
+        Public Function SoloNumeros(ByVal Tecla As Short, ByVal PermitirPunto As Boolean) As Short
+            If Tecla < 32 OrElse (Tecla >= 48 And Tecla <= 57) OrElse (PermitirPunto And Tecla = 46) Then Return Tecla
+            Return 0
+        End Function
+
+        ' Pinta el fondo del control (amarillo al entrar, blanco al salir).
+        Public Sub PintaFondoDelObjeto(ByVal Objeto As Object, ByVal Color As Color)
+            Objeto.BackColor = Color
+        End Sub
+
+        ' Llena el combo con la columna CampoTexto y el arreglo con la columna CampoClave, en el
+        ' mismo orden, para que Arreglo(combo.SelectedIndex) sea la clave elegida. Los dos ultimos
+        ' parametros no se usan (el programa los envia en Nothing).
+        Public Sub LlenarCombo(ByVal Combo As ComboBox, ByRef Arreglo() As Integer, ByVal Lector As SqlDataReader, ByVal CampoClave As String, ByVal CampoTexto As String, ByVal Parametro6 As Object, ByVal Parametro7 As Object)
+            Dim Claves As New List(Of Integer)
+            Do While Lector.Read()
+                Claves.Add(CInt(Lector(CampoClave)))
+                Combo.Items.Add(Lector(CampoTexto).ToString.Trim)
+            Loop
+            Lector.Close()
+            Arreglo = Claves.ToArray()
+        End Sub
+    End Class
+End Namespace

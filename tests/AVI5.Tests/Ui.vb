@@ -1,0 +1,58 @@
+Imports System.Reflection
+
+''' <summary>
+''' Ayudas de las pruebas: contestan los dialogos modales que abre un trabajo (con un Timer del
+''' mismo hilo, que corre dentro del ciclo del dialogo) y buscan controles por texto o por tipo.
+''' </summary>
+Module Ui
+
+    ''' <summary>
+    ''' Un paso por dialogo esperado: cuando la forma visible mas reciente tiene ese titulo, se
+    ''' ejecuta su accion (despues del Tick, para que un dialogo que ella abra tambien se conteste).
+    ''' Regresa los titulos contestados y, para los MsgBox, su texto ("TITULO: texto").
+    ''' </summary>
+    Function Responder(ParamArray Pasos() As KeyValuePair(Of String, Action(Of Form))) As List(Of String)
+        Dim Pendientes As New Queue(Of KeyValuePair(Of String, Action(Of Form)))(Pasos)
+        Dim Vistas As New List(Of String)
+        Dim Reloj As New Timer With {.Interval = 150}
+        AddHandler Reloj.Tick, Sub()
+                                   If Pendientes.Count = 0 Then Reloj.Dispose() : Return
+                                   Dim Abierta As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
+                                   If Abierta Is Nothing OrElse Abierta.Text <> Pendientes.Peek().Key Then Return
+                                   Dim Accion = Pendientes.Dequeue().Value
+                                   Dim Texto = TextoDeMensaje(Abierta)
+                                   Vistas.Add(Abierta.Text & If(Texto = "", "", ": " & Texto))
+                                   Abierta.BeginInvoke(Sub() Accion(Abierta))
+                               End Sub
+        Reloj.Start()
+        Return Vistas
+    End Function
+
+    ''' <summary>Paso para el dialogo de ese titulo; sin accion, contesta OK.</summary>
+    Function Paso(Titulo As String, Optional Accion As Action(Of Form) = Nothing) As KeyValuePair(Of String, Action(Of Form))
+        Return New KeyValuePair(Of String, Action(Of Form))(Titulo, If(Accion, Sub(f) Clic(f, "OK")))
+    End Function
+
+    ''' <summary>Texto de un mensaje de MsgBox de Mono (lo guarda en un campo privado).</summary>
+    Function TextoDeMensaje(f As Form) As String
+        Dim Campo As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return If(Campo Is Nothing, "", CStr(Campo.GetValue(f)))
+    End Function
+
+    Function Clic(Contenedor As Control, Texto As String) As Boolean
+        Dim b As Button = Controles(Of Button)(Contenedor).FirstOrDefault(Function(x) x.Text = Texto)
+        If b Is Nothing Then Return False
+        b.PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>Controles de ese tipo dentro del contenedor, en el orden en que se agregaron.</summary>
+    Function Controles(Of T As Control)(Contenedor As Control) As List(Of T)
+        Dim Lista As New List(Of T)
+        For Each c As Control In Contenedor.Controls
+            If TypeOf c Is T Then Lista.Add(CType(c, T))
+            Lista.AddRange(Controles(Of T)(c))
+        Next
+        Return Lista
+    End Function
+End Module
