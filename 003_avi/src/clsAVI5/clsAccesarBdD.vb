@@ -46,7 +46,12 @@ Namespace clsAVI5
 
         ' "OK" cuando se abre la base de datos en el servidor y responde una consulta; "" si no.
         Public Function PruebaDeComunicacion(ByVal BaseDeDatos As String, ByVal Servidor As String) As String
-            ' Pendiente: lo llena el issue 3 (servidor de base de datos).
+            Try
+                Using rs As SqlDataReader = Consulta(Servidor, BaseDeDatos, "SELECT 1")
+                    If rs.Read() Then Return "OK"
+                End Using
+            Catch ex As Exception
+            End Try
             Return ""
         End Function
 

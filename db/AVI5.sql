@@ -1,0 +1,2 @@
+-- Base de datos de la tienda (el nombre que guarda BDD). La crea el servidor al primer uso.
+-- Tablas, vistas y procedimientos en el subconjunto de SQL que corre en SQL Server y en el sustituto.

@@ -1,0 +1,1 @@
+-- Catalogos del SAT (paises, claves de unidad, bancos, monedas).
