@@ -533,6 +533,7 @@ ProcesaSistema:
 
     Sub MuestraMensaje(ByVal Mensaje As String, ByVal MensajeInformativo As Boolean, ByVal NumeroDeMensaje As Integer)
         Dim Resultado As Integer = 0
+        MsgBox(Mensaje, If(MensajeInformativo, MsgBoxStyle.Information, MsgBoxStyle.Exclamation), "MENSAJE")
 
     End Sub
     ''' <summary>

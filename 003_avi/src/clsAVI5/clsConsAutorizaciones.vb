@@ -5,8 +5,7 @@ Namespace clsAVI5
     Public Class clsConsAutorizaciones
 
         Public Function ConsultaAutorizacionesPorGrupo(ByVal BaseDeDatos As String, ByVal Servidor As String, ByVal Grupo As Object) As SqlDataReader
-            ' Pendiente: lo llena el issue 4 (Login y arranque).
-            Return Nothing
+            Return clsAccesarBdD.Consulta(Servidor, BaseDeDatos, "SELECT [Relationship], [Nombre en el menu], [Autorizado] FROM AVI005AUT WHERE [Grupo] = @Grupo ORDER BY [Relationship]", "@Grupo", Grupo)
         End Function
     End Class
 End Namespace

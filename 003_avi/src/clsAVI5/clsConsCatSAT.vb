@@ -5,8 +5,7 @@ Namespace clsAVI5
     Public Class clsConsCatSAT
 
         Public Function ObtenerPaises(ByVal BaseDeDatos As String, ByVal Servidor As String) As SqlDataReader
-            ' Pendiente: lo llena el issue 4 (Login y arranque).
-            Return Nothing
+            Return clsAccesarBdD.Consulta(Servidor, BaseDeDatos, "SELECT [Pais], [Descripcion], [Predeterminado] FROM SATPais ORDER BY [Descripcion]")
         End Function
     End Class
 End Namespace

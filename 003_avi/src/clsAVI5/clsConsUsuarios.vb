@@ -5,8 +5,7 @@ Namespace clsAVI5
     Public Class clsConsUsuarios
 
         Public Function ConsultaUsuario(ByVal BaseDeDatos As String, ByVal Servidor As String, ByVal Usuario As String) As SqlDataReader
-            ' Pendiente: lo llena el issue 4 (Login y arranque).
-            Return Nothing
+            Return clsAccesarBdD.Consulta(Servidor, BaseDeDatos, "SELECT [Clave], [Nombre], [Password], [Grupo] FROM AVI003USU WHERE [Clave] = @Usuario", "@Usuario", Usuario)
         End Function
     End Class
 End Namespace

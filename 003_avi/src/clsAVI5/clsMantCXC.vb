@@ -5,8 +5,7 @@ Namespace clsAVI5
     Public Class clsMantCXC
 
         Public Function ConsultaCobranzaRHF(ByVal BaseDeDatos As String, ByVal Servidor As String, ByVal Fecha As String) As DataSet
-            ' Pendiente: lo llena el issue 4 (Login y arranque).
-            Return Nothing
+            Return clsMantCXP.ResumenPorVencimiento(Servidor, BaseDeDatos, "AVI011CXC", Fecha, "Resumen")
         End Function
 
         Public Function SaldoEnCreditosPorCliente(ByVal BaseDeDatos As String, ByVal Servidor As String, ByVal Cliente As Integer) As SqlDataReader

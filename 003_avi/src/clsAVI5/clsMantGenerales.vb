@@ -5,8 +5,7 @@ Namespace clsAVI5
     Public Class clsMantGenerales
 
         Public Function ConsultaDatosGenerales(ByVal BaseDeDatos As String, ByVal Servidor As String) As SqlDataReader
-            ' Pendiente: lo llena el issue 4 (Login y arranque).
-            Return Nothing
+            Return clsAccesarBdD.Consulta(Servidor, BaseDeDatos, "SELECT * FROM AVI001GEN")
         End Function
     End Class
 End Namespace

@@ -5,13 +5,11 @@ Namespace clsAVI5
     Public Class clsMantPEMCL
 
         Public Function ObtenerEstadosPorPais(ByVal BaseDeDatos As String, ByVal Servidor As String, ByVal Pais As String) As SqlDataReader
-            ' Pendiente: lo llena el issue 4 (Login y arranque).
-            Return Nothing
+            Return clsAccesarBdD.Consulta(Servidor, BaseDeDatos, "SELECT [Estado], [Nombre] FROM EMCLEstados WHERE [Pais] = @Pais ORDER BY [Nombre]", "@Pais", Pais)
         End Function
 
         Public Function ObtenerMunicipios(ByVal BaseDeDatos As String, ByVal Servidor As String) As SqlDataReader
-            ' Pendiente: lo llena el issue 4 (Login y arranque).
-            Return Nothing
+            Return clsAccesarBdD.Consulta(Servidor, BaseDeDatos, "SELECT [Estado], [Municipio], [Nombre] FROM EMCLMunicipios ORDER BY [Estado], [Nombre]")
         End Function
     End Class
 End Namespace

@@ -29,5 +29,16 @@ Namespace clsProcGenerales
             Lector.Close()
             Arreglo = Claves.ToArray()
         End Sub
+
+        ' Acomoda controles en dos columnas: cada texto se vuelve la etiqueta del control que le
+        ' sigue; un control sin texto antes (un boton) ocupa su propia celda.
+        Public Shared Function Renglones(ByVal ParamArray Elementos() As Object) As TableLayoutPanel
+            Dim Tabla As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 2, .Padding = New Padding(10), .AutoScroll = True}
+            For Each Elemento As Object In Elementos
+                If TypeOf Elemento Is String Then Elemento = New Label With {.Text = Elemento, .AutoSize = True, .Anchor = AnchorStyles.Left}
+                Tabla.Controls.Add(Elemento)
+            Next
+            Return Tabla
+        End Function
     End Class
 End Namespace

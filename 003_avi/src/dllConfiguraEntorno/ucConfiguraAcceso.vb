@@ -18,16 +18,13 @@ Namespace dllConfiguraEntorno
         Private WithEvents btnCancelar As New Button With {.Text = "Cancelar", .Width = 90}
 
         Public Sub New()
-            Dim Tabla As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 2, .Padding = New Padding(10)}
+            Dim Elementos As New List(Of Object)
             For Each Campo As String In {"Número de producto", "Servidor", "Instancia", "Puerto", "Base de datos", "Tienda"}
-                Dim Caja As New TextBox With {.Width = 260}
-                Cajas.Add(Caja)
-                Tabla.Controls.Add(New Label With {.Text = Campo, .AutoSize = True, .Anchor = AnchorStyles.Left})
-                Tabla.Controls.Add(Caja)
+                Cajas.Add(New TextBox With {.Width = 260})
+                Elementos.AddRange({Campo, Cajas.Last})
             Next
-            Tabla.Controls.Add(btnAceptar)
-            Tabla.Controls.Add(btnCancelar)
-            Me.Controls.Add(Tabla)
+            Elementos.AddRange({btnAceptar, btnCancelar})
+            Me.Controls.Add(clsProcGenerales.clsProcGenerales.Renglones(Elementos.ToArray))
             Me.Size = New Size(420, 250)
         End Sub
 
