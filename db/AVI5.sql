@@ -95,3 +95,150 @@ CREATE TABLE AVI011CXC (
     [Usuario] varchar(50) NULL,
     [Fecha de actualizacion] datetime NULL,
     PRIMARY KEY ([Cliente], [Documento]));
+
+-- Catalogos de clasificacion de productos
+CREATE TABLE AVI007DEP (
+    [Departamento] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(60) NOT NULL,
+    [Observaciones] varchar(200) NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI008FAM (
+    [Departamento] int NOT NULL,
+    [Familia] int NOT NULL,
+    [Descripcion] varchar(60) NOT NULL,
+    [Observaciones] varchar(200) NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Departamento], [Familia]));
+
+CREATE TABLE AVI009PRE (
+    [Presentacion] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(60) NOT NULL,
+    [Permite fracciones] bit NOT NULL DEFAULT 0,
+    [Permitir cambiar cantidad de producto] bit NOT NULL DEFAULT 0,
+    [Permitir cambiar importe del producto] bit NOT NULL DEFAULT 0,
+    [Permitir cambiar descripcion del producto] bit NOT NULL DEFAULT 0,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI013MAR (
+    [Marca] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(60) NOT NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI039COL (
+    [Color] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(60) NOT NULL,
+    [Color abreviado] varchar(5) NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI046TAL (
+    [Talla] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(60) NOT NULL,
+    [Medida abreviada] varchar(5) NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+-- Proveedores y clientes, con sus vistas de datos completos
+CREATE TABLE AVI016PRV (
+    [Proveedor] int NOT NULL PRIMARY KEY,
+    [Empresa] varchar(100) NOT NULL,
+    [RFC] varchar(13) NULL,
+    [Nombre] varchar(100) NULL,
+    [Calle] varchar(100) NULL,
+    [noExterior] varchar(10) NULL,
+    [noInterior] varchar(10) NULL,
+    [Pais] varchar(3) NULL,
+    [Estado] varchar(3) NULL,
+    [Municipio] varchar(3) NULL,
+    [Colonia] varchar(100) NULL,
+    [Localidad] varchar(100) NULL,
+    [CodigoPostal] varchar(5) NULL,
+    [Referencia] varchar(200) NULL,
+    [Pagina WEB] varchar(100) NULL,
+    [eMail] varchar(100) NULL,
+    [Telefono1] varchar(20) NULL,
+    [Telefono2] varchar(20) NULL,
+    [Fax] varchar(20) NULL,
+    [Movil] varchar(20) NULL,
+    [Condicion del credito] varchar(20) NULL,
+    [Plazo del credito] int NOT NULL DEFAULT 0,
+    [Periodo de tiempo] int NOT NULL DEFAULT 0,
+    [Ultima compra] datetime NULL,
+    [Banco] int NOT NULL DEFAULT 0,
+    [Numero de cuenta] varchar(20) NULL,
+    [Clabe bancaria] varchar(18) NULL,
+    [Bitacora] varchar(500) NULL,
+    [Activo] bit NOT NULL DEFAULT 1,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI017CLI (
+    [Cliente] int NOT NULL PRIMARY KEY,
+    [Nombre] varchar(100) NOT NULL,
+    [Calle] varchar(100) NULL,
+    [noExterior] varchar(10) NULL,
+    [noInterior] varchar(10) NULL,
+    [RFC] varchar(13) NULL,
+    [Pais] varchar(3) NULL,
+    [Estado] varchar(3) NULL,
+    [Municipio] varchar(3) NULL,
+    [Colonia] varchar(100) NULL,
+    [Localidad] varchar(100) NULL,
+    [CodigoPostal] varchar(5) NULL,
+    [Referencia] varchar(200) NULL,
+    [Telefono] varchar(20) NULL,
+    [Extension] varchar(10) NULL,
+    [Movil] varchar(20) NULL,
+    [e-mail1] varchar(100) NULL,
+    [e-mail2] varchar(100) NULL,
+    [Limite de credito] decimal(18,2) NOT NULL DEFAULT 0,
+    [Lista de precios asignada] int NOT NULL DEFAULT 0,
+    [Activo] bit NOT NULL DEFAULT 1,
+    [Enviar factura por correo] bit NOT NULL DEFAULT 0,
+    [Enviar xml por correo] bit NOT NULL DEFAULT 0,
+    [UsoCFDI] varchar(4) NULL,
+    [ClaveRegimenFiscal] varchar(3) NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+-- Periodos de tiempo del credito de proveedores
+CREATE TABLE AVI018PDT (
+    [Periodo de tiempo] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(30) NOT NULL,
+    [Equivalencia en dias] int NOT NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE VIEW vwProveedoresDatosCompletos AS
+SELECT p.[Proveedor], p.[Empresa], p.[RFC], p.[Nombre], p.[Calle], p.[noExterior], p.[noInterior],
+    p.[Pais], pa.[Descripcion] AS [NombrePais], p.[Estado], e.[Nombre] AS [NombreEstado],
+    p.[Municipio], m.[Nombre] AS [NombreMunicipio], p.[Colonia], p.[Localidad], p.[CodigoPostal],
+    p.[Referencia], p.[Pagina WEB], p.[eMail], p.[Telefono1], p.[Telefono2], p.[Fax], p.[Movil],
+    p.[Condicion del credito], p.[Plazo del credito], p.[Periodo de tiempo], t.[Descripcion] AS [DescripcionPDT],
+    t.[Equivalencia en dias], p.[Ultima compra], p.[Banco], b.[Descripcion] AS [NombreBanco],
+    p.[Numero de cuenta], p.[Clabe bancaria], p.[Bitacora], p.[Activo], p.[Usuario], p.[Fecha de actualizacion]
+FROM AVI016PRV p
+    LEFT JOIN SAT.dbo.SATPais pa ON pa.[Pais] = p.[Pais]
+    LEFT JOIN EMCL.dbo.EMCLEstados e ON e.[Estado] = p.[Estado]
+    LEFT JOIN EMCL.dbo.EMCLMunicipios m ON m.[Estado] = p.[Estado] AND m.[Municipio] = p.[Municipio]
+    LEFT JOIN AVI018PDT t ON t.[Periodo de tiempo] = p.[Periodo de tiempo]
+    LEFT JOIN SAT.dbo.SATBancos b ON b.[Banco] = p.[Banco];
+
+CREATE VIEW vwClientesDatosCompletos AS
+SELECT c.[Cliente], c.[Nombre], c.[Calle], c.[noExterior], c.[noInterior], c.[RFC],
+    c.[Pais], pa.[Descripcion] AS [NombrePais], c.[Estado], e.[Nombre] AS [NombreEstado],
+    c.[Municipio], m.[Nombre] AS [NombreMunicipio], c.[Colonia] AS [NombreColonia], c.[Localidad] AS [NombreLocalidad],
+    c.[CodigoPostal], c.[Referencia], c.[Telefono], c.[Extension], c.[Movil], c.[e-mail1], c.[e-mail2],
+    c.[Limite de credito], c.[Lista de precios asignada], c.[Activo], c.[Enviar factura por correo],
+    c.[Enviar xml por correo], c.[UsoCFDI], c.[ClaveRegimenFiscal], r.[Descripcion] AS [RegimenFiscal],
+    c.[Usuario], c.[Fecha de actualizacion]
+FROM AVI017CLI c
+    LEFT JOIN SAT.dbo.SATPais pa ON pa.[Pais] = c.[Pais]
+    LEFT JOIN EMCL.dbo.EMCLEstados e ON e.[Estado] = c.[Estado]
+    LEFT JOIN EMCL.dbo.EMCLMunicipios m ON m.[Estado] = c.[Estado] AND m.[Municipio] = c.[Municipio]
+    LEFT JOIN SAT.dbo.SATRegimenFiscal r ON r.[ClaveRegimenFiscal] = c.[ClaveRegimenFiscal];

@@ -481,7 +481,7 @@ Public Class frmCatalogoGenerico
             End If
             Me.Cursor = Cursors.WaitCursor
             Application.DoEvents()
-            AccionTeclaInicio()
+            AccionPaginaEspecifica()
             Me.Cursor = Cursors.Default
             Application.DoEvents()
         Else

@@ -39,8 +39,39 @@ Module Ui
         Return If(Campo Is Nothing, "", CStr(Campo.GetValue(f)))
     End Function
 
+    ''' <summary>
+    ''' Da clic en la opcion de la cinta, como el usuario, y regresa la ventana que abrio. La
+    ''' ventana principal se muestra sin su Load (que es el arranque con licencia): las pruebas
+    ''' empiezan detras de la licencia.
+    ''' </summary>
+    Function Abre(Opcion As C1.Win.C1Ribbon.RibbonButton) As Form
+        Dim Principal As Form = Global.AVI5.My.MyProject.Forms.mdiAVI5
+        If Not Principal.Visible Then
+            Dim Eventos = CType(GetType(System.ComponentModel.Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Principal), System.ComponentModel.EventHandlerList)
+            Eventos(GetType(Form).GetField("LoadEvent", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)) = Nothing
+            Principal.Show()
+        End If
+        Opcion.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Opcion, Nothing)
+        Return Principal.ActiveMdiChild
+    End Function
+
+    ''' <summary>El control que sigue a la etiqueta con ese texto (como los acomoda Renglones).</summary>
+    Function Campo(Contenedor As Control, Etiqueta As String) As Control
+        For Each Tabla In Controles(Of TableLayoutPanel)(Contenedor)
+            For i As Integer = 0 To Tabla.Controls.Count - 2
+                If TypeOf Tabla.Controls(i) Is Label AndAlso Tabla.Controls(i).Text = Etiqueta Then Return Tabla.Controls(i + 1)
+            Next
+        Next
+        Throw New ArgumentException("No hay campo " & Etiqueta)
+    End Function
+
+    ''' <summary>Los valores de una columna del grid, como texto.</summary>
+    Function Columna(Grid As DataGridView, Indice As Integer) As String()
+        Return Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(Indice).Value)).ToArray
+    End Function
+
     Function Clic(Contenedor As Control, Texto As String) As Boolean
-        Dim b As Button = Controles(Of Button)(Contenedor).FirstOrDefault(Function(x) x.Text = Texto)
+        Dim b As Button = Controles(Of Button)(Contenedor).FirstOrDefault(Function(x) x.Text = Texto OrElse x.Name = Texto)
         If b Is Nothing Then Return False
         b.PerformClick()
         Return True

@@ -1,7 +1,11 @@
 Namespace aviMarcas
 
-    ' Editor de registro del catalogo. Pendiente: lo llena el issue 5 (Catalogos).
+    ' Editor del registro de marca (AVI013MAR).
     Public Class ucMarcas
         Inherits clsProcGenerales.ucEditorBase
+
+        Public Sub New()
+            MyBase.New("AVI013MAR", "Marca", "Descripcion*")
+        End Sub
     End Class
 End Namespace

@@ -57,8 +57,19 @@ Namespace clsAVI5
 
         ' Muestra en el grid la pagina pedida de SELECT Campos FROM Tabla [WHERE ...] [ORDER BY ...].
         Public Function ProcesarCatalogo(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Tabla As String, ByVal Campos As Object, ByVal Condiciones As Object, ByVal OrdenadoPor As Object, ByVal Grid As DataGridView, ByRef Pagina As Integer, ByVal TamañoDePagina As Integer, ByRef Paginas As Integer) As Integer
-            ' Pendiente: lo llena el issue 5 (Catalogos).
-            Return 0
+            Dim Sql As String = "SELECT " & Campos & " FROM " & Tabla
+            If Not String.IsNullOrEmpty(Condiciones) Then Sql &= " WHERE " & Condiciones
+            If Not String.IsNullOrEmpty(OrdenadoPor) Then Sql &= " ORDER BY " & OrdenadoPor
+            Dim Todos As DataTable = clsAccesarBdD.Tabla(Servidor, BaseDeDatos, Sql)
+            ' Se pagina aqui: la pagina pedida queda entre 1 y el numero de paginas.
+            Paginas = Math.Max(1, CInt(Math.Ceiling(Todos.Rows.Count / TamañoDePagina)))
+            Pagina = Math.Min(Math.Max(Pagina, 1), Paginas)
+            Dim Hoja As DataTable = Todos.Clone()
+            For i As Integer = (Pagina - 1) * TamañoDePagina To Math.Min(Pagina * TamañoDePagina, Todos.Rows.Count) - 1
+                Hoja.ImportRow(Todos.Rows(i))
+            Next
+            Grid.DataSource = Hoja
+            Return Paginas
         End Function
     End Class
 End Namespace
