@@ -242,3 +242,62 @@ FROM AVI017CLI c
     LEFT JOIN EMCL.dbo.EMCLEstados e ON e.[Estado] = c.[Estado]
     LEFT JOIN EMCL.dbo.EMCLMunicipios m ON m.[Estado] = c.[Estado] AND m.[Municipio] = c.[Municipio]
     LEFT JOIN SAT.dbo.SATRegimenFiscal r ON r.[ClaveRegimenFiscal] = c.[ClaveRegimenFiscal];
+
+-- Tablas de mantenimiento de la tienda
+CREATE TABLE AVI019TMV (
+    [Tipo de movimiento] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(60) NOT NULL,
+    [Entrada] bit NOT NULL DEFAULT 1,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI020MEM (
+    [Membrete] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(100) NOT NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI021LEY (
+    [Leyenda] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(200) NOT NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI022CAJ (
+    [Almacen] int NOT NULL,
+    [Caja] int NOT NULL,
+    [Descripcion] varchar(60) NOT NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Caja]));
+
+CREATE TABLE AVI023TDO (
+    [Tipo de documento] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(60) NOT NULL,
+    [Abreviatura] varchar(5) NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI024PGE (
+    [Lista de precios] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(60) NOT NULL,
+    [Porcentaje] decimal(9,2) NOT NULL DEFAULT 0,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI025IMP (
+    [Impuesto] int NOT NULL PRIMARY KEY,
+    [Descripcion] varchar(60) NOT NULL,
+    [Tasa] decimal(9,4) NOT NULL DEFAULT 0,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL);
+
+CREATE TABLE AVI026VEN (
+    [Almacen] int NOT NULL,
+    [Vendedor] int NOT NULL,
+    [Nombre] varchar(100) NOT NULL,
+    [Comision] decimal(9,2) NOT NULL DEFAULT 0,
+    [Activo] bit NOT NULL DEFAULT 1,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Vendedor]));

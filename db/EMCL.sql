@@ -10,3 +10,10 @@ CREATE TABLE EMCLMunicipios (
     [Municipio] varchar(3) NOT NULL,
     [Nombre] varchar(100) NOT NULL,
     PRIMARY KEY ([Estado], [Municipio]));
+
+CREATE TABLE EMCLColonias (
+    [Colonia] int NOT NULL PRIMARY KEY,
+    [Estado] varchar(3) NULL,
+    [Municipio] varchar(3) NULL,
+    [Nombre] varchar(100) NOT NULL,
+    [CodigoPostal] varchar(5) NULL);

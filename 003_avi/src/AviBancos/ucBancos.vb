@@ -1,7 +1,12 @@
 Namespace AviBancos
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de bancos del SAT (SAT.dbo.SATBancos).
     Public Class ucBancos
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("SAT.dbo.SATBancos", "Banco", "Descripcion*", "RazonSocial")
+            Auditoria = False
+        End Sub
     End Class
 End Namespace

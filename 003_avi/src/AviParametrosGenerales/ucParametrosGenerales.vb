@@ -1,7 +1,11 @@
 Namespace AviParametrosGenerales
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de datos generales (el renglon 1 es el que lee el arranque) (AVI001GEN).
     Public Class ucParametrosGenerales
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI001GEN", "Registro", "Permitir seleccionar almacen?", "ServicioPaginaWeb?", "FechaDeInicioWeb@", "PuertoTiendaWeb", "ServicioWebSuspendido?", "MotivoSuspencionWeb", "FechaSuspencionWeb@", "CarpetaImagenesWeb", "CarpetaInstructivosPDFWeb", "CarpetaInformacionTecnicaPDFWeb", "CarpetaDeVideoWeb", "PuertoFTPWeb", "UsuarioFTPWeb", "PasswordFTPWeb", "FacturacionDePrueba?")
+        End Sub
     End Class
 End Namespace

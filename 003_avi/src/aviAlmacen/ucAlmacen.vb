@@ -1,7 +1,11 @@
 Namespace aviAlmacen
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de almacenes (AVI002ALM).
     Public Class ucAlmacen
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI002ALM", "Almacen", "Nombre*", "RFC", "ClaveRegimenFiscal", "noCertificado", "Prefijo", "Ruta de reportes", "Manejar sistema de puntos?", "Vigencia de cotizaciones en dias#", "Cotizaciones en hoja o ticket*", "Ticket5880?", "ClienteGenerico#", "IVA En todos los productos?", "VersionFactura*")
+        End Sub
     End Class
 End Namespace

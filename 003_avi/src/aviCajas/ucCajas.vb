@@ -1,7 +1,17 @@
 Namespace aviCajas
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de cajas del almacen (AVI022CAJ).
     Public Class ucCajas
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI022CAJ", "Caja", "Descripcion*")
+            LlaveFija = "Almacen"
+        End Sub
+
+        Public Overrides Sub InicializarControl()
+            ValorFijo = Almacen
+            MyBase.InicializarControl()
+        End Sub
     End Class
 End Namespace

@@ -1,7 +1,13 @@
 Namespace aviColonias
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de colonias (base de datos EMCL) (EMCLColonias).
     Public Class ucColonias
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("EMCLColonias", "Colonia", "Estado", "Municipio", "Nombre*", "CodigoPostal")
+            Auditoria = False
+            BaseDeDatos = "EMCL"
+        End Sub
     End Class
 End Namespace

@@ -1,7 +1,11 @@
 Namespace aviImpuestos
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de impuestos y sus tasas (AVI025IMP).
     Public Class ucImpuestos
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI025IMP", "Impuesto", "Descripcion*", "Tasa$")
+        End Sub
     End Class
 End Namespace

@@ -1,7 +1,11 @@
 Namespace aviLeyendas
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de leyendas (AVI021LEY).
     Public Class ucLeyendas
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI021LEY", "Leyenda", "Descripcion*")
+        End Sub
     End Class
 End Namespace

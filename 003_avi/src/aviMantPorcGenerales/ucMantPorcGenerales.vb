@@ -1,7 +1,11 @@
 Namespace aviMantPorcGenerales
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de porcentajes generales de las listas de precios (AVI024PGE).
     Public Class ucMantPorcGenerales
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI024PGE", "Lista de precios", "Descripcion*", "Porcentaje$")
+        End Sub
     End Class
 End Namespace

@@ -1,7 +1,11 @@
 Namespace aviMembretes
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de membretes (AVI020MEM).
     Public Class ucMembretes
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI020MEM", "Membrete", "Descripcion*")
+        End Sub
     End Class
 End Namespace

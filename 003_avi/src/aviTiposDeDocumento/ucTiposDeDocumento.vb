@@ -1,7 +1,11 @@
 Namespace aviTiposDeDocumento
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de tipos de documento (AVI023TDO).
     Public Class ucTiposDeDocumento
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI023TDO", "Tipo de documento", "Descripcion*", "Abreviatura")
+        End Sub
     End Class
 End Namespace

@@ -1,7 +1,11 @@
 Namespace aviTiposDeMovimiento
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de tipos de movimiento (AVI019TMV).
     Public Class ucTiposDeMovimiento
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI019TMV", "Tipo de movimiento", "Descripcion*", "Entrada?")
+        End Sub
     End Class
 End Namespace

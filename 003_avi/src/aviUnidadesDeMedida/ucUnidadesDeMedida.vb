@@ -1,7 +1,12 @@
 Namespace aviUnidadesDeMedida
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de claves de unidad del SAT (SAT.dbo.SATClaveUnidad).
     Public Class ucUnidadesDeMedida
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("SAT.dbo.SATClaveUnidad", "ClaveUnidad*", "Nombre*", "Descripcion", "Nota", "InicioVigencia@", "FinVigencia@", "Simbolo", "Predeterminado?")
+            Auditoria = False
+        End Sub
     End Class
 End Namespace

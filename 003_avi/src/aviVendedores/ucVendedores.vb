@@ -1,7 +1,17 @@
 Namespace aviVendedores
 
-    ' Mantenimiento de la tabla. Pendiente: lo llena el issue 6 (ventanas de mantenimiento).
+    ' Mantenimiento de vendedores del almacen (AVI026VEN).
     Public Class ucVendedores
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucMantenimientoBase
+
+        Public Sub New()
+            MyBase.New("AVI026VEN", "Vendedor", "Nombre*", "Comision$", "Activo?")
+            LlaveFija = "Almacen"
+        End Sub
+
+        Public Overrides Sub InicializarControl()
+            ValorFijo = Almacen
+            MyBase.InicializarControl()
+        End Sub
     End Class
 End Namespace

@@ -44,6 +44,51 @@ Namespace clsAVI5
             End Using
         End Function
 
+        ' Mantenimiento de una tabla por su clave (Llave) y, si la tiene, la columna del nivel
+        ' superior que tambien forma la clave (LlaveFija = ValorFijo; "" si no hay).
+        Private Shared Function Donde(ByVal Llave As String, ByVal LlaveFija As String) As String
+            Return " WHERE [" & Llave & "] = @Llave" & If(LlaveFija = "", "", " AND [" & LlaveFija & "] = @Fijo")
+        End Function
+
+        Friend Shared Function SiguienteClave(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Tabla As String, ByVal Llave As String, ByVal LlaveFija As String, ByVal ValorFijo As Object) As Integer
+            Return CInt(clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT COALESCE(MAX([" & Llave & "]), 0) + 1 AS Siguiente FROM " & Tabla & If(LlaveFija = "", "", " WHERE [" & LlaveFija & "] = @Fijo"), "@Fijo", ValorFijo).Rows(0)(0))
+        End Function
+
+        Friend Shared Function ConsultaRegistro(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Tabla As String, ByVal Llave As String, ByVal Clave As Object, ByVal LlaveFija As String, ByVal ValorFijo As Object) As DataRow
+            Return clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT * FROM " & Tabla & Donde(Llave, LlaveFija), "@Llave", Clave, "@Fijo", ValorFijo).Rows(0)
+        End Function
+
+        Friend Shared Function ConsultaRegistros(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Tabla As String, ByVal Llave As String, ByVal LlaveFija As String, ByVal ValorFijo As Object) As DataTable
+            Return clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT * FROM " & Tabla & If(LlaveFija = "", "", " WHERE [" & LlaveFija & "] = @Fijo") & " ORDER BY [" & Llave & "]", "@Fijo", ValorFijo)
+        End Function
+
+        ' Da de alta (2), cambia (3) o borra (4) el registro con los valores por columna.
+        Friend Shared Function GrabaRegistro(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Tabla As String, ByVal Llave As String, ByVal Clave As Object, ByVal LlaveFija As String, ByVal ValorFijo As Object, ByVal Valores As Dictionary(Of String, Object), ByVal Proceso As Integer) As Integer
+            Dim Parametros As New List(Of Object)({"@Llave", Clave, "@Fijo", ValorFijo})
+            Dim Columnas As New List(Of String)
+            For Each Par In Valores
+                Parametros.AddRange({"@p" & Columnas.Count, Par.Value})
+                Columnas.Add("[" & Par.Key & "]")
+            Next
+            Dim Sql As String
+            Select Case Proceso
+                Case 2
+                    Dim Nombres As New List(Of String)
+                    For i As Integer = 0 To Columnas.Count - 1
+                        Nombres.Add("@p" & i)
+                    Next
+                    Sql = "INSERT INTO " & Tabla & " ([" & Llave & "], " & If(LlaveFija = "", "", "[" & LlaveFija & "], ") & String.Join(", ", Columnas) & ") VALUES (@Llave, " & If(LlaveFija = "", "", "@Fijo, ") & String.Join(", ", Nombres) & ")"
+                Case 4
+                    Sql = "DELETE FROM " & Tabla & Donde(Llave, LlaveFija)
+                Case Else
+                    For i As Integer = 0 To Columnas.Count - 1
+                        Columnas(i) &= " = @p" & i
+                    Next
+                    Sql = "UPDATE " & Tabla & " SET " & String.Join(", ", Columnas) & Donde(Llave, LlaveFija)
+            End Select
+            Return Ejecuta(Servidor, BaseDeDatos, Sql, Parametros.ToArray)
+        End Function
+
         ' "OK" cuando se abre la base de datos en el servidor y responde una consulta; "" si no.
         Public Function PruebaDeComunicacion(ByVal BaseDeDatos As String, ByVal Servidor As String) As String
             Try

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 Namespace clsProcGenerales
 
     ' Base de los editores de registro que abren los catalogos (frmCatalogoGenerico*): muestran
@@ -8,6 +6,7 @@ Namespace clsProcGenerales
     ' (NombreDeUsuario) y Fecha de actualizacion. CerrarElControl avisa que el editor termino.
     ' Cada editor solo nombra su tabla, su clave y sus campos; la marca al final del nombre del
     ' campo dice como se captura: * requerido, ? si/no, # entero, $ importe, @ fecha (opcional).
+    ' Una clave marcada con * la escribe el usuario en vez de ser la siguiente.
     Public Class ucEditorBase
         Inherits ucBase
 
@@ -16,18 +15,22 @@ Namespace clsProcGenerales
         Public Property ProcesoDeOperacion As Integer
 
         Protected ReadOnly Tabla, Llave As String
+        Protected ReadOnly ClaveCapturada As Boolean
         Protected ReadOnly Campos() As String
         ' Columna y valor del nivel superior que tambien forma la clave (familias: Departamento).
         Protected LlaveFija As String = ""
         Protected ValorFijo As Object
+        ' Las tablas del SAT y de EMCL no llevan Usuario ni Fecha de actualizacion.
+        Protected Auditoria As Boolean = True
         Protected ReadOnly txtClave As New TextBox With {.ReadOnly = True, .Width = 100}
         Protected ReadOnly Cajas As New Dictionary(Of String, Control)
         Protected WithEvents btnAceptar As New Button With {.Text = "Aceptar"}
         Protected WithEvents btnCancelar As New Button With {.Text = "Cancelar"}
 
-        Protected Sub New(ByVal Tabla As String, ByVal Llave As String, ByVal ParamArray Campos() As String)
+        Public Sub New(ByVal Tabla As String, ByVal Llave As String, ByVal ParamArray Campos() As String)
             Me.Tabla = Tabla
-            Me.Llave = Llave
+            Me.ClaveCapturada = Llave.EndsWith("*")
+            Me.Llave = Columna(Llave)
             Me.Campos = Campos
             Me.Size = New Size(460, 120 + 28 * Campos.Length)
         End Sub
@@ -39,18 +42,17 @@ Namespace clsProcGenerales
         Public Overrides Sub InicializarControl()
             Me.Controls.Clear()
             Me.Controls.Add(Renglones(Llave, txtClave, btnAceptar, btnCancelar))
-            Select Case ProcesoDeOperacion
-                Case 2
-                    txtClave.Text = SiguienteClave()
-                Case 3, 4
-                    CargaRegistro(Registro)
-                    If ProcesoDeOperacion = 4 Then
-                        btnAceptar.Text = "Borrar"
-                        For Each Caja As Control In Cajas.Values
-                            Caja.Enabled = False
-                        Next
-                    End If
-            End Select
+            If ProcesoDeOperacion = 2 Then
+                Limpia()
+            Else
+                CargaRegistro(Registro)
+                If ProcesoDeOperacion = 4 Then
+                    btnAceptar.Text = "Borrar"
+                    For Each Caja As Control In Cajas.Values
+                        Caja.Enabled = False
+                    Next
+                End If
+            End If
         End Sub
 
         ' Los controles de los campos, con la clave al principio y los elementos dados al final.
@@ -63,7 +65,7 @@ Namespace clsProcGenerales
                     Case "?"c : Caja = New CheckBox
                     Case "#"c : Caja = New NumericUpDown With {.Maximum = Integer.MaxValue, .Minimum = 0}
                     Case "$"c : Caja = New NumericUpDown With {.Maximum = 999999999, .DecimalPlaces = 2}
-                    Case "@"c : Caja = New DateTimePicker With {.ShowCheckBox = True, .Checked = False, .Format = DateTimePickerFormat.Short}
+                    Case "@"c : Caja = New DateTimePicker With {.ShowCheckBox = True, .Format = DateTimePickerFormat.Short}
                     Case Else : Caja = New TextBox With {.Width = 280}
                 End Select
                 Cajas(Columna(Campo)) = Caja
@@ -75,38 +77,38 @@ Namespace clsProcGenerales
             Return clsProcGenerales.Renglones(Elementos.ToArray)
         End Function
 
-        ' Condicion de la clave (y del nivel superior) sobre @Llave y @Fijo.
-        Private Function Donde() As String
-            Return " WHERE [" & Llave & "] = @Llave" & If(LlaveFija = "", "", " AND [" & LlaveFija & "] = @Fijo")
-        End Function
-
-        Protected Function SiguienteClave() As Integer
-            Using rs As SqlDataReader = clsAVI5.clsAccesarBdD.Consulta(Servidor, BaseDeDatos, "SELECT COALESCE(MAX([" & Llave & "]), 0) + 1 AS Siguiente FROM " & Tabla & If(LlaveFija = "", "", " WHERE [" & LlaveFija & "] = @Fijo"), "@Fijo", ValorFijo)
-                rs.Read()
-                Return CInt(rs(0))
-            End Using
-        End Function
+        ' Deja los campos vacios para un registro nuevo, con la siguiente clave.
+        Protected Sub Limpia()
+            ProcesoDeOperacion = 2
+            txtClave.ReadOnly = Not ClaveCapturada
+            txtClave.Text = If(ClaveCapturada, "", CStr(clsAVI5.clsAccesarBdD.SiguienteClave(Servidor, BaseDeDatos, Tabla, Llave, LlaveFija, ValorFijo)))
+            For Each Caja As Control In Cajas.Values
+                Muestra(Caja, DBNull.Value)
+            Next
+        End Sub
 
         ' Pone en los controles los valores del renglon con esa clave.
         Protected Sub CargaRegistro(ByVal Clave As Object)
-            txtClave.Text = CStr(Clave)
-            Using rs As SqlDataReader = clsAVI5.clsAccesarBdD.Consulta(Servidor, BaseDeDatos, "SELECT * FROM " & Tabla & Donde(), "@Llave", Clave, "@Fijo", ValorFijo)
-                rs.Read()
-                For Each Par In Cajas
-                    Dim Valor As Object = rs(Par.Key)
-                    Select Case True
-                        Case TypeOf Par.Value Is CheckBox : CType(Par.Value, CheckBox).Checked = Not IsDBNull(Valor) AndAlso CBool(Valor)
-                        Case TypeOf Par.Value Is NumericUpDown : CType(Par.Value, NumericUpDown).Value = If(IsDBNull(Valor), 0, CDec(Valor))
-                        Case TypeOf Par.Value Is DateTimePicker
-                            CType(Par.Value, DateTimePicker).Checked = Not IsDBNull(Valor)
-                            If Not IsDBNull(Valor) Then CType(Par.Value, DateTimePicker).Value = CDate(Valor)
-                        Case Else : Par.Value.Text = Valor.ToString.Trim
-                    End Select
-                Next
-            End Using
+            txtClave.ReadOnly = True
+            txtClave.Text = CStr(Clave).Trim
+            Dim Renglon As DataRow = clsAVI5.clsAccesarBdD.ConsultaRegistro(Servidor, BaseDeDatos, Tabla, Llave, Clave, LlaveFija, ValorFijo)
+            For Each Par In Cajas
+                Muestra(Par.Value, Renglon(Par.Key))
+            Next
         End Sub
 
-        Private Function ValorDe(ByVal Caja As Control) As Object
+        Private Shared Sub Muestra(ByVal Caja As Control, ByVal Valor As Object)
+            Select Case True
+                Case TypeOf Caja Is CheckBox : CType(Caja, CheckBox).Checked = Not IsDBNull(Valor) AndAlso CBool(Valor)
+                Case TypeOf Caja Is NumericUpDown : CType(Caja, NumericUpDown).Value = If(IsDBNull(Valor), 0, CDec(Valor))
+                Case TypeOf Caja Is DateTimePicker
+                    CType(Caja, DateTimePicker).Checked = Not IsDBNull(Valor)
+                    If Not IsDBNull(Valor) Then CType(Caja, DateTimePicker).Value = CDate(Valor)
+                Case Else : Caja.Text = Valor.ToString.Trim
+            End Select
+        End Sub
+
+        Private Shared Function ValorDe(ByVal Caja As Control) As Object
             Select Case True
                 Case TypeOf Caja Is CheckBox : Return CType(Caja, CheckBox).Checked
                 Case TypeOf Caja Is NumericUpDown : Return CType(Caja, NumericUpDown).Value
@@ -118,38 +120,27 @@ Namespace clsProcGenerales
         ' Da de alta (2), cambia (3) o borra (4) el registro de la clave mostrada. Regresa True si
         ' lo hizo; un campo requerido vacio, un borrado no confirmado o un error lo impiden.
         Protected Function Graba() As Boolean
-            For Each Campo As String In Campos
-                If Campo.EndsWith("*") AndAlso Cajas(Columna(Campo)).Text.Trim = "" Then
-                    MsgBox("Especifique " & Columna(Campo) & ".", MsgBoxStyle.Exclamation, "DATOS INCOMPLETOS")
-                    Cajas(Columna(Campo)).Focus()
+            Dim Requeridos As New List(Of String)(From Campo In Campos Where Campo.EndsWith("*") Select Columna(Campo))
+            If ClaveCapturada Then Requeridos.Insert(0, Llave)
+            For Each Requerido As String In Requeridos
+                Dim Caja As Control = If(Requerido = Llave, txtClave, Cajas(Requerido))
+                If Caja.Text.Trim = "" Then
+                    MsgBox("Especifique " & Requerido & ".", MsgBoxStyle.Exclamation, "DATOS INCOMPLETOS")
+                    Caja.Focus()
                     Return False
                 End If
             Next
-            Dim Parametros As New List(Of Object)({"@Llave", CInt(txtClave.Text), "@Fijo", ValorFijo, "@Usuario", NombreDeUsuario, "@Fecha", Now})
-            Dim Nombres As New List(Of String)
-            For Each Columna As String In Cajas.Keys
-                Parametros.AddRange({"@p" & Nombres.Count, ValorDe(Cajas(Columna))})
-                Nombres.Add("[" & Columna & "]")
+            If ProcesoDeOperacion = 4 AndAlso MsgBox("¿Desea borrar el registro " & txtClave.Text & "?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "BORRAR REGISTRO") <> MsgBoxResult.Yes Then Return False
+            Dim Valores As New Dictionary(Of String, Object)
+            For Each Par In Cajas
+                Valores(Par.Key) = ValorDe(Par.Value)
             Next
-            Dim Sql As String
-            Select Case ProcesoDeOperacion
-                Case 2
-                    Dim Valores As New List(Of String)
-                    For i As Integer = 0 To Nombres.Count - 1
-                        Valores.Add("@p" & i)
-                    Next
-                    Sql = "INSERT INTO " & Tabla & " ([" & Llave & "], " & If(LlaveFija = "", "", "[" & LlaveFija & "], ") & String.Join(", ", Nombres) & ", [Usuario], [Fecha de actualizacion]) VALUES (@Llave, " & If(LlaveFija = "", "", "@Fijo, ") & String.Join(", ", Valores) & ", @Usuario, @Fecha)"
-                Case 4
-                    If MsgBox("¿Desea borrar el registro " & txtClave.Text & "?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "BORRAR REGISTRO") <> MsgBoxResult.Yes Then Return False
-                    Sql = "DELETE FROM " & Tabla & Donde()
-                Case Else
-                    For i As Integer = 0 To Nombres.Count - 1
-                        Nombres(i) &= " = @p" & i
-                    Next
-                    Sql = "UPDATE " & Tabla & " SET " & String.Join(", ", Nombres) & ", [Usuario] = @Usuario, [Fecha de actualizacion] = @Fecha" & Donde()
-            End Select
+            If Auditoria Then
+                Valores("Usuario") = NombreDeUsuario
+                Valores("Fecha de actualizacion") = Now
+            End If
             Try
-                clsAVI5.clsAccesarBdD.Ejecuta(Servidor, BaseDeDatos, Sql, Parametros.ToArray)
+                clsAVI5.clsAccesarBdD.GrabaRegistro(Servidor, BaseDeDatos, Tabla, Llave, If(ClaveCapturada, CObj(txtClave.Text.Trim), CInt(txtClave.Text)), LlaveFija, ValorFijo, Valores, ProcesoDeOperacion)
                 Return True
             Catch ex As Exception
                 MsgBox("No se grabó el registro. " & ex.Message, MsgBoxStyle.Critical, "ERROR AL GRABAR")
@@ -157,12 +148,20 @@ Namespace clsProcGenerales
             End Try
         End Function
 
-        Private Sub btnAceptar_Click(sender As Object, e As EventArgs) Handles btnAceptar.Click
+        Protected Overridable Sub Aceptar()
             If Graba() Then Termina()
         End Sub
 
-        Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
+        Protected Overridable Sub Cancelar()
             Termina()
+        End Sub
+
+        Private Sub btnAceptar_Click(sender As Object, e As EventArgs) Handles btnAceptar.Click
+            Aceptar()
+        End Sub
+
+        Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
+            Cancelar()
         End Sub
 
         ' Cierra la ventana del editor antes de avisar: asi el dialogo termina normalmente aunque
