@@ -214,6 +214,7 @@ CREATE TABLE AVI018PDT (
     [Usuario] varchar(50) NULL,
     [Fecha de actualizacion] datetime NULL);
 
+GO
 CREATE VIEW vwProveedoresDatosCompletos AS
 SELECT p.[Proveedor], p.[Empresa], p.[RFC], p.[Nombre], p.[Calle], p.[noExterior], p.[noInterior],
     p.[Pais], pa.[Descripcion] AS [NombrePais], p.[Estado], e.[Nombre] AS [NombreEstado],
@@ -229,6 +230,7 @@ FROM AVI016PRV p
     LEFT JOIN AVI018PDT t ON t.[Periodo de tiempo] = p.[Periodo de tiempo]
     LEFT JOIN SAT.dbo.SATBancos b ON b.[Banco] = p.[Banco];
 
+GO
 CREATE VIEW vwClientesDatosCompletos AS
 SELECT c.[Cliente], c.[Nombre], c.[Calle], c.[noExterior], c.[noInterior], c.[RFC],
     c.[Pais], pa.[Descripcion] AS [NombrePais], c.[Estado], e.[Nombre] AS [NombreEstado],
@@ -242,6 +244,7 @@ FROM AVI017CLI c
     LEFT JOIN EMCL.dbo.EMCLEstados e ON e.[Estado] = c.[Estado]
     LEFT JOIN EMCL.dbo.EMCLMunicipios m ON m.[Estado] = c.[Estado] AND m.[Municipio] = c.[Municipio]
     LEFT JOIN SAT.dbo.SATRegimenFiscal r ON r.[ClaveRegimenFiscal] = c.[ClaveRegimenFiscal];
+GO
 
 -- Tablas de mantenimiento de la tienda
 CREATE TABLE AVI019TMV (
@@ -301,3 +304,86 @@ CREATE TABLE AVI026VEN (
     [Usuario] varchar(50) NULL,
     [Fecha de actualizacion] datetime NULL,
     PRIMARY KEY ([Almacen], [Vendedor]));
+
+-- Productos de cada almacen
+CREATE TABLE AVI015PRO (
+    [Almacen] int NOT NULL,
+    [Producto] int NOT NULL,
+    [Descripcion] varchar(100) NOT NULL,
+    [Departamento] int NULL,
+    [Familia] int NULL,
+    [Marca] int NULL,
+    [Presentacion] int NULL,
+    [Precio de venta] decimal(18,2) NOT NULL DEFAULT 0,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Producto]));
+GO
+
+-- Reportes por clasificacion: cada catalogo por nombre y por numero
+CREATE PROCEDURE sp_AlmacenesPorNombre AS
+SELECT [Almacen], [Nombre], [RFC], [Prefijo] FROM AVI002ALM ORDER BY [Nombre]
+GO
+CREATE PROCEDURE sp_AlmacenesPorNumero AS
+SELECT [Almacen], [Nombre], [RFC], [Prefijo] FROM AVI002ALM ORDER BY [Almacen]
+GO
+CREATE PROCEDURE sp_DepartamentosPorNombre AS
+SELECT [Departamento], [Descripcion], [Observaciones] FROM AVI007DEP ORDER BY [Descripcion]
+GO
+CREATE PROCEDURE sp_DepartamentosPorNumero AS
+SELECT [Departamento], [Descripcion], [Observaciones] FROM AVI007DEP ORDER BY [Departamento]
+GO
+CREATE PROCEDURE sp_FamiliasPorNombre AS
+SELECT f.[Familia], f.[Descripcion], f.[Departamento], d.[Descripcion] AS [Departamento descripcion] FROM AVI008FAM f LEFT JOIN AVI007DEP d ON d.[Departamento] = f.[Departamento] ORDER BY f.[Descripcion]
+GO
+CREATE PROCEDURE sp_FamiliasPorNumero AS
+SELECT f.[Familia], f.[Descripcion], f.[Departamento], d.[Descripcion] AS [Departamento descripcion] FROM AVI008FAM f LEFT JOIN AVI007DEP d ON d.[Departamento] = f.[Departamento] ORDER BY f.[Departamento], f.[Familia]
+GO
+CREATE PROCEDURE sp_MarcasPorNombre AS
+SELECT [Marca], [Descripcion] FROM AVI013MAR ORDER BY [Descripcion]
+GO
+CREATE PROCEDURE sp_MarcasPorNumero AS
+SELECT [Marca], [Descripcion] FROM AVI013MAR ORDER BY [Marca]
+GO
+CREATE PROCEDURE sp_PresentacionesPorNombre AS
+SELECT [Presentacion], [Descripcion], [Permite fracciones] FROM AVI009PRE ORDER BY [Descripcion]
+GO
+CREATE PROCEDURE sp_PresentacionesPorNumero AS
+SELECT [Presentacion], [Descripcion], [Permite fracciones] FROM AVI009PRE ORDER BY [Presentacion]
+GO
+CREATE PROCEDURE sp_UnidadDeMedidaPorNombre AS
+SELECT [ClaveUnidad], [Nombre], [Simbolo] FROM SAT.dbo.SATClaveUnidad ORDER BY [Nombre]
+GO
+CREATE PROCEDURE sp_UnidadDeMedidaPorNumero AS
+SELECT [ClaveUnidad], [Nombre], [Simbolo] FROM SAT.dbo.SATClaveUnidad ORDER BY [ClaveUnidad]
+GO
+CREATE PROCEDURE sp_ColoresPorNombre AS
+SELECT [Color], [Descripcion], [Color abreviado] FROM AVI039COL ORDER BY [Descripcion]
+GO
+CREATE PROCEDURE sp_ColoresPorNumero AS
+SELECT [Color], [Descripcion], [Color abreviado] FROM AVI039COL ORDER BY [Color]
+GO
+CREATE PROCEDURE sp_TallasPorNombre AS
+SELECT [Talla], [Descripcion], [Medida abreviada] FROM AVI046TAL ORDER BY [Descripcion]
+GO
+CREATE PROCEDURE sp_TallasPorNumero AS
+SELECT [Talla], [Descripcion], [Medida abreviada] FROM AVI046TAL ORDER BY [Talla]
+GO
+CREATE PROCEDURE sp_ProductosPorAlmacenYNombreSC @Almacen int AS
+SELECT [Producto], [Descripcion], [Departamento], [Familia], [Marca], [Presentacion], [Precio de venta] FROM AVI015PRO WHERE [Almacen] = @Almacen ORDER BY [Descripcion]
+GO
+CREATE PROCEDURE sp_ProductosPorAlmacenYNumeroSC @Almacen int AS
+SELECT [Producto], [Descripcion], [Departamento], [Familia], [Marca], [Presentacion], [Precio de venta] FROM AVI015PRO WHERE [Almacen] = @Almacen ORDER BY [Producto]
+GO
+CREATE PROCEDURE sp_BancosPorNombre AS
+SELECT [Banco], [Descripcion], [RazonSocial] FROM SAT.dbo.SATBancos ORDER BY [Descripcion]
+GO
+CREATE PROCEDURE sp_BancosPorNumero AS
+SELECT [Banco], [Descripcion], [RazonSocial] FROM SAT.dbo.SATBancos ORDER BY [Banco]
+GO
+CREATE PROCEDURE sp_TiposDeMonedaPorNombre AS
+SELECT [Moneda], [Descripcion] FROM SAT.dbo.SATMoneda ORDER BY [Descripcion]
+GO
+CREATE PROCEDURE sp_TiposDeMonedaPorNumero AS
+SELECT [Moneda], [Descripcion] FROM SAT.dbo.SATMoneda ORDER BY [Moneda]
+GO

@@ -36,6 +36,18 @@ Namespace clsAVI5
             Return dt
         End Function
 
+        ' Ejecuta un procedimiento almacenado y regresa sus renglones.
+        Friend Shared Function Procedimiento(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Nombre As String, ByVal ParamArray Parametros() As Object) As DataTable
+            Dim dt As New DataTable
+            Using cnx As SqlConnection = Conexion(Servidor, BaseDeDatos)
+                cnx.Open()
+                Dim cmd As SqlCommand = Comando(cnx, Nombre, Parametros)
+                cmd.CommandType = CommandType.StoredProcedure
+                dt.Load(cmd.ExecuteReader())
+            End Using
+            Return dt
+        End Function
+
         ' Ejecuta INSERT, UPDATE o DELETE y regresa los renglones afectados.
         Friend Shared Function Ejecuta(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Sql As String, ByVal ParamArray Parametros() As Object) As Integer
             Using cnx As SqlConnection = Conexion(Servidor, BaseDeDatos)
