@@ -54,4 +54,16 @@ Public Class BaseDeDatosTests
         Assert.Equal("", Registry.GetValue("HKEY_LOCAL_MACHINE\Software\BELTAVEL", "PTO", Nothing))
         Assert.Equal("", New clsAVI5.clsAccesarBdD().PruebaDeComunicacion(Entorno.BaseDeDatos, "127.0.0.1,1"))
     End Sub
+
+    <Fact>
+    Public Sub ElPuertoSoloAceptaDigitosYTeclasDeControl()
+        Dim f As New AVI5.frmBaseDeDatos
+        Dim Puerto = f.Controls.Find("txtPuerto", True)(0)
+        Dim Rechaza = Function(Tecla As Char)
+                          Dim e As New KeyPressEventArgs(Tecla)
+                          GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Puerto, {e})
+                          Return e.Handled
+                      End Function
+        Assert.Equal({False, False, True, True, True}, {Rechaza("7"c), Rechaza(ChrW(8)), Rechaza("a"c), Rechaza("."c), Rechaza("-"c)})
+    End Sub
 End Class

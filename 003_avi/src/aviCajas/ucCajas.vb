@@ -8,10 +8,5 @@ Namespace aviCajas
             MyBase.New("AVI022CAJ", "Caja", "Descripcion*")
             LlaveFija = "Almacen"
         End Sub
-
-        Public Overrides Sub InicializarControl()
-            ValorFijo = Almacen
-            MyBase.InicializarControl()
-        End Sub
     End Class
 End Namespace

@@ -8,10 +8,5 @@ Namespace aviVendedores
             MyBase.New("AVI026VEN", "Vendedor", "Nombre*", "Comision$", "Activo?")
             LlaveFija = "Almacen"
         End Sub
-
-        Public Overrides Sub InicializarControl()
-            ValorFijo = Almacen
-            MyBase.InicializarControl()
-        End Sub
     End Class
 End Namespace

@@ -18,6 +18,8 @@ Namespace clsProcGenerales
         End Sub
 
         Public Overrides Sub InicializarControl()
+            ' Las tablas del almacen (cajas, vendedores) muestran solo los renglones del que se opera.
+            If LlaveFija = "Almacen" Then ValorFijo = Almacen
             Me.Controls.Clear()
             Me.Controls.Add(dgvRegistros)
             Dim Campos = Renglones(Llave, txtClave, btnCancelar, btnAceptar, btnBorrar)
