@@ -63,11 +63,14 @@ Public Class LoginTests
         Assert.True(Ventana.AlmCatColores.Visible)
         Assert.True(Ventana.TabAlmacen.Visible)
 
-        ' El Administrador ve todo aunque su grupo niegue opciones.
+        ' El Administrador ve todo aunque su grupo niegue opciones, y el grupo 1 da la paridad del dia.
         DetrasDeLaLicencia()
         CreaUsuario("Administrador", "admin", 1, 1, "TabVentas", False, 3, "AlmCatMarcas", False)
         Entra("Administrador", "admin")
+        SaveSetting("AVI5", "CNFG", "FDP", CStr(Now.AddDays(-1)))
+        Dim Vistas = Responder(Paso("MENSAJE"))
         Assert.Equal(0, Main2())
+        Assert.Equal("MENSAJE: Especifique la paridad del dolar aqui", Vistas.Single)
         Assert.True(Global.AVI5.My.MyProject.Forms.mdiAVI5.TabVentas.Visible)
         Assert.True(Global.AVI5.My.MyProject.Forms.mdiAVI5.AlmCatMarcas.Visible)
     End Sub
@@ -102,6 +105,28 @@ Public Class LoginTests
         SaveSetting("AVI5", "CNFG", "NDA", "72")
         Ejecuta(BaseDeDatos, "DELETE FROM AVI002ALM WHERE Almacen = 72")
         Assert.Equal(6, Main2())
+    End Sub
+
+    <Fact>
+    Public Sub LaActualizacionDescargaElArchivoOAvisaQueNoPudo()
+        Dim Origen = Path.GetTempFileName()
+        File.WriteAllText(Origen, "instalador")
+        Dim Carpeta = Path.GetDirectoryName(Origen)
+        File.Delete(Path.Combine(Carpeta, "AVI5Setup.zip"))
+        Dim Vistas = Responder(Paso("Actualizar AVI5", Sub(d)
+                                                           Controles(Of TextBox)(d)(0).Text = Carpeta
+                                                           Clic(d, "Descargar")
+                                                       End Sub))
+        Dim f As New frmActualizarSoftware With {.LinkDeDescarga = New Uri(Origen).AbsoluteUri, .ArchivoDeDescarga = "AVI5Setup.zip"}
+        f.ShowDialog()
+        Assert.True(f.ArchivoDescargado)
+        Assert.Equal("instalador", File.ReadAllText(Path.Combine(Carpeta, "AVI5Setup.zip")))
+
+        Vistas = Responder(Paso("Actualizar AVI5", Sub(d) Clic(d, "Descargar")), Paso("ACTUALIZAR AVI5"), Paso("Actualizar AVI5", Sub(d) Clic(d, "Cancelar")))
+        f = New frmActualizarSoftware With {.LinkDeDescarga = New Uri(Origen & ".no").AbsoluteUri, .ArchivoDeDescarga = "otro.zip"}
+        f.ShowDialog()
+        Assert.False(f.ArchivoDescargado)
+        Assert.StartsWith("ACTUALIZAR AVI5: No fue posible descargar el archivo.", Vistas(1))
     End Sub
 
     <Fact>
