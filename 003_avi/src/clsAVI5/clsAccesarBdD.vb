@@ -22,28 +22,31 @@ Namespace clsAVI5
 
         ' Ejecuta una consulta y regresa el lector abierto.
         Friend Shared Function Consulta(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Sql As String, ByVal ParamArray Parametros() As Object) As SqlDataReader
-            Dim cnx As SqlConnection = Conexion(Servidor, BaseDeDatos)
-            cnx.Open()
-            Return Comando(cnx, Sql, Parametros).ExecuteReader(CommandBehavior.CloseConnection)
+            Return Lector(Servidor, BaseDeDatos, Sql, CommandType.Text, Parametros)
         End Function
 
         ' Ejecuta una consulta y regresa sus renglones en una tabla.
         Friend Shared Function Tabla(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Sql As String, ByVal ParamArray Parametros() As Object) As DataTable
-            Dim dt As New DataTable
-            Using rs As SqlDataReader = Consulta(Servidor, BaseDeDatos, Sql, Parametros)
-                dt.Load(rs)
-            End Using
-            Return dt
+            Return Renglones(Lector(Servidor, BaseDeDatos, Sql, CommandType.Text, Parametros))
         End Function
 
         ' Ejecuta un procedimiento almacenado y regresa sus renglones.
         Friend Shared Function Procedimiento(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Nombre As String, ByVal ParamArray Parametros() As Object) As DataTable
+            Return Renglones(Lector(Servidor, BaseDeDatos, Nombre, CommandType.StoredProcedure, Parametros))
+        End Function
+
+        Private Shared Function Lector(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Sql As String, ByVal Tipo As CommandType, ByVal Parametros() As Object) As SqlDataReader
+            Dim cnx As SqlConnection = Conexion(Servidor, BaseDeDatos)
+            cnx.Open()
+            Dim cmd As SqlCommand = Comando(cnx, Sql, Parametros)
+            cmd.CommandType = Tipo
+            Return cmd.ExecuteReader(CommandBehavior.CloseConnection)
+        End Function
+
+        Private Shared Function Renglones(ByVal rs As SqlDataReader) As DataTable
             Dim dt As New DataTable
-            Using cnx As SqlConnection = Conexion(Servidor, BaseDeDatos)
-                cnx.Open()
-                Dim cmd As SqlCommand = Comando(cnx, Nombre, Parametros)
-                cmd.CommandType = CommandType.StoredProcedure
-                dt.Load(cmd.ExecuteReader())
+            Using rs
+                dt.Load(rs)
             End Using
             Return dt
         End Function

@@ -38,14 +38,13 @@ Namespace rptGeneralPorClasificacion
 
         Private Sub MuestraReporte()
             Dim PorNombre As Boolean = rbNombre.Checked
+            Dim Origen As String = If(PorNombre, ProcAlmacenadoA, ProcAlmacenadoN)
             Dim Datos As DataTable
             Try
                 If TipoDeObjeto = "TX" Then
-                    Datos = clsAVI5.clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT * FROM " & If(PorNombre, ProcAlmacenadoA, ProcAlmacenadoN) & " ORDER BY " & If(PorNombre, "[Descripcion]", "1, 2"))
-                ElseIf ParametroAlmacen <> 0 Then
-                    Datos = clsAVI5.clsAccesarBdD.Procedimiento(Servidor, BaseDeDatos, If(PorNombre, ProcAlmacenadoA, ProcAlmacenadoN), "@Almacen", ParametroAlmacen)
+                    Datos = clsAVI5.clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT * FROM " & Origen & " ORDER BY " & If(PorNombre, "[Descripcion]", "1, 2"))
                 Else
-                    Datos = clsAVI5.clsAccesarBdD.Procedimiento(Servidor, BaseDeDatos, If(PorNombre, ProcAlmacenadoA, ProcAlmacenadoN))
+                    Datos = clsAVI5.clsAccesarBdD.Procedimiento(Servidor, BaseDeDatos, Origen, If(ParametroAlmacen <> 0, {"@Almacen", CObj(ParametroAlmacen)}, {}))
                 End If
                 Dim Reporte As New ReportDocument
                 Reporte.Load(IO.Path.Combine(Application.StartupPath, If(PorNombre, ReporteA, ReporteN)))
