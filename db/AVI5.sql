@@ -27,7 +27,7 @@ CREATE TABLE AVI002ALM (
     [Almacen] int NOT NULL PRIMARY KEY,
     [Nombre] varchar(60) NOT NULL,
     [RFC] varchar(13) NULL,
-    [ClaveRegimenFiscal] varchar(3) NULL,
+    [ClaveRegimenFiscal] varchar(3) NOT NULL DEFAULT '',
     [noCertificado] varchar(20) NULL,
     [Prefijo] varchar(10) NULL,
     [Ruta de reportes] varchar(200) NULL,

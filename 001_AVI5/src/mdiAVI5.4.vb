@@ -127,7 +127,6 @@ Partial Public Class mdiAVI5
         Else
             With AVI5.frmConfAcceso
                 .UcConfiguraAcceso1.MuestraLaInformacionRecopilada()
-                .MdiParent = Me
                 .WindowState = FormWindowState.Normal
                 .ShowDialog()
                 ' The application ends only when server and database are both non-empty and the

@@ -5,7 +5,7 @@ Namespace C1.Win.C1Ribbon
 
     Public Class C1Ribbon
         Inherits Control
-        Implements System.ComponentModel.ISupportInitialize
+        Implements System.ComponentModel.ISupportInitialize, IMessageFilter
 
         Private Const AltoCab As Integer = 24, AltoFila As Integer = 24, AltoPie As Integer = 18
         Private mIniciando As Boolean
@@ -197,25 +197,35 @@ Namespace C1.Win.C1Ribbon
             Invalidate()
         End Sub
 
-        ' Los atajos (ShortcutKeys) se atienden en el KeyDown de la forma (con KeyPreview); primero
-        ' los de la pestaña elegida.
+        ' Los atajos (ShortcutKeys) se toman al nivel de las teclas de comando, antes que el KeyDown
+        ' de la forma, y consumen la tecla: un filtro de mensajes ve cada tecla que llega a la forma o
+        ' a sus hijas MDI. Primero los de la pestaña elegida.
         Protected Overrides Sub OnParentChanged(e As EventArgs)
             MyBase.OnParentChanged(e)
-            If mForma IsNot Nothing Then RemoveHandler mForma.KeyDown, AddressOf TeclaForma
             mForma = FindForm()
-            If mForma IsNot Nothing Then AddHandler mForma.KeyDown, AddressOf TeclaForma
+            If mForma IsNot Nothing Then Application.AddMessageFilter(Me) Else Application.RemoveMessageFilter(Me)
         End Sub
 
-        Private Sub TeclaForma(sender As Object, e As KeyEventArgs)
-            If e.Handled OrElse Not Enabled Then Return
-            Dim b As RibbonButton = Atajo(mSel, e.KeyData)
-            For Each t In Tabs
-                If b Is Nothing Then b = Atajo(t, e.KeyData)
-            Next
-            If b Is Nothing Then Return
-            e.SuppressKeyPress = True
-            b.OnClick()
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            Application.RemoveMessageFilter(Me)
+            MyBase.Dispose(disposing)
         End Sub
+
+        Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            Const WM_KEYDOWN As Integer = &H100, WM_SYSKEYDOWN As Integer = &H104
+            If (m.Msg <> WM_KEYDOWN AndAlso m.Msg <> WM_SYSKEYDOWN) OrElse mForma Is Nothing OrElse Not Enabled Then Return False
+            Dim c As Control = Control.FromChildHandle(m.HWnd)
+            Dim f As Form = If(c Is Nothing, Nothing, c.FindForm())
+            If f Is Nothing OrElse (f IsNot mForma AndAlso f.MdiParent IsNot mForma) Then Return False
+            Dim k As Keys = CType(m.WParam.ToInt32 And Keys.KeyCode, Keys) Or Control.ModifierKeys
+            Dim b As RibbonButton = Atajo(mSel, k)
+            For Each t In Tabs
+                If b Is Nothing Then b = Atajo(t, k)
+            Next
+            If b Is Nothing Then Return False
+            b.OnClick()
+            Return True
+        End Function
 
         Private Function Atajo(t As RibbonTab, k As Keys) As RibbonButton
             If t Is Nothing OrElse Not (t.Visible AndAlso t.Enabled) Then Return Nothing

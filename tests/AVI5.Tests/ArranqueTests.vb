@@ -79,4 +79,53 @@ Public Class ArranqueTests
         Assert.Equal(3, Vistas.Count)
         Assert.Equal("", f.UcConfiguraAcceso1.pLicenciaOK)
     End Sub
+    ' Configurar Acceso sin archivo de configuracion abre el dialogo; la licencia se rechaza y la
+    ' ventana principal sigue en uso.
+    <Fact>
+    Public Sub ConfigurarAccesoDesdeLaCintaAbreElDialogoYLaVentanaSigueEnUso()
+        DetrasDeLaLicencia()
+        Dim Ventana = Global.AVI5.My.MyProject.Forms.mdiAVI5
+        Dim Vistas = Responder(Paso("Configurar Acceso", Sub(d)
+                                                              Dim Cajas = Controles(Of TextBox)(d)
+                                                              Cajas(0).Text = "12345-67890-12345-67890"
+                                                              Cajas(1).Text = "127.0.0.1"
+                                                              Cajas(4).Text = "AVI5"
+                                                              Clic(d, "Aceptar")
+                                                          End Sub),
+                               Paso("LICENCIA NO VALIDADA"))
+        Abre(Ventana.HerConCAcceso)
+        Assert.Equal(2, Vistas.Count)
+        Assert.True(Ventana.Enabled)
+        Assert.Equal(Cursors.Default, Ventana.Cursor)
+        Assert.IsType(Of AVI5.frmCatalogoGenerico)(Abre(Ventana.AlmCatDepartamentos))
+    End Sub
+
+    ' Un atajo de la cinta consume su tecla: Ctrl+C abre un solo cotizador, Alt+P un catalogo de
+    ' productos y el Ctrl+P del KeyDown de la ventana sigue abriendolo.
+    <Fact>
+    Public Sub CadaAtajoAbreUnaSolaVentana()
+        DetrasDeLaLicencia()
+        Dim Ventana = Principal()
+        For Each Tecla In {"ctrl+c", "alt+p", "ctrl+p"}
+            Dim Antes = Ventana.MdiChildren.Length
+            Ventana.Activate()
+            Ventana.Focus()
+            Application.DoEvents()
+            Teclea(Tecla)
+            Assert.Equal(Antes + 1, Ventana.MdiChildren.Length)
+        Next
+        Assert.Equal({"frmCotizador", "frmMantProductos33", "frmMantProductos33"}, Ventana.MdiChildren.Select(Function(f) f.GetType().Name))
+    End Sub
+
+    ' Una tecla de verdad (XTEST) a la ventana que tiene el foco, atendiendo los mensajes mientras llega.
+    Private Sub Teclea(Tecla As String)
+        Dim p = Process.Start(New ProcessStartInfo("xdotool", "key --delay 50 " & Tecla) With {.UseShellExecute = False})
+        While Not p.HasExited
+            Application.DoEvents()
+        End While
+        For i As Integer = 1 To 20
+            Threading.Thread.Sleep(10)
+            Application.DoEvents()
+        Next
+    End Sub
 End Class

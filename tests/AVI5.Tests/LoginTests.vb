@@ -108,6 +108,19 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub UnAlmacenSinRegimenFiscalAvisaYMain2Termina()
+        CreaUsuario("cajero4", "c4", 9, 1, "TabVentas", True)
+        gUsuario = "cajero4"
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI002ALM WHERE Almacen = 73")
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI002ALM (Almacen, Nombre) VALUES (73, 'Sin Regimen')")
+        SaveSetting("AVI5", "CNFG", "NDA", "73")
+        Dim Vistas = Responder(Paso("REGIMEN FISCAL NO ACTUALIZADO"))
+        Assert.Equal(0, Main2())
+        Assert.StartsWith("REGIMEN FISCAL NO ACTUALIZADO: Actualice el catálogo de Almacenes", Vistas.Single)
+        Assert.Equal("", EmisorRegimenFiscal)
+    End Sub
+
+    <Fact>
     Public Sub LaActualizacionDescargaElArchivoOAvisaQueNoPudo()
         Dim Origen = Path.GetTempFileName()
         File.WriteAllText(Origen, "instalador")

@@ -45,14 +45,20 @@ Module Ui
     ''' empiezan detras de la licencia.
     ''' </summary>
     Function Abre(Opcion As C1.Win.C1Ribbon.RibbonButton) As Form
-        Dim Principal As Form = Global.AVI5.My.MyProject.Forms.mdiAVI5
-        If Not Principal.Visible Then
-            Dim Eventos = CType(GetType(System.ComponentModel.Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Principal), System.ComponentModel.EventHandlerList)
-            Eventos(GetType(Form).GetField("LoadEvent", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)) = Nothing
-            Principal.Show()
-        End If
+        Dim Ventana = Principal()
         Opcion.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Opcion, Nothing)
-        Return Principal.ActiveMdiChild
+        Return Ventana.ActiveMdiChild
+    End Function
+
+    ''' <summary>La ventana principal, mostrada sin su Load.</summary>
+    Function Principal() As AVI5.mdiAVI5
+        Dim Ventana = Global.AVI5.My.MyProject.Forms.mdiAVI5
+        If Not Ventana.Visible Then
+            Dim Eventos = CType(GetType(System.ComponentModel.Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Ventana), System.ComponentModel.EventHandlerList)
+            Eventos(GetType(Form).GetField("LoadEvent", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)) = Nothing
+            Ventana.Show()
+        End If
+        Return Ventana
     End Function
 
     ''' <summary>El control que sigue a la etiqueta con ese texto (como los acomoda Renglones).</summary>
