@@ -38,6 +38,7 @@ CREATE TABLE AVI002ALM (
     [ClienteGenerico] int NOT NULL DEFAULT 0,
     [IVA En todos los productos] bit NOT NULL DEFAULT 0,
     [VersionFactura] varchar(5) NOT NULL DEFAULT '4.0',
+    [Password del certificado] varchar(100) NULL,
     [Usuario] varchar(50) NULL,
     [Fecha de actualizacion] datetime NULL);
 
@@ -81,20 +82,28 @@ CREATE TABLE AVI006TDM (
 CREATE TABLE AVI010CXP (
     [Proveedor] int NOT NULL,
     [Documento] varchar(20) NOT NULL,
+    [Fecha] datetime NULL,
+    [Importe] decimal(18,2) NOT NULL DEFAULT 0,
     [Fecha de vencimiento] datetime NOT NULL,
     [Saldo] decimal(18,2) NOT NULL,
     [Usuario] varchar(50) NULL,
     [Fecha de actualizacion] datetime NULL,
     PRIMARY KEY ([Proveedor], [Documento]));
 
+-- Cada credito de un cliente nace de una venta a credito (Almacen, Caja, Operacion)
 CREATE TABLE AVI011CXC (
+    [Credito] int NOT NULL PRIMARY KEY,
     [Cliente] int NOT NULL,
     [Documento] varchar(20) NOT NULL,
+    [Almacen] int NULL,
+    [Caja] int NULL,
+    [Operacion] int NULL,
+    [Fecha] datetime NULL,
+    [Importe] decimal(18,2) NOT NULL DEFAULT 0,
     [Fecha de vencimiento] datetime NOT NULL,
     [Saldo] decimal(18,2) NOT NULL,
     [Usuario] varchar(50) NULL,
-    [Fecha de actualizacion] datetime NULL,
-    PRIMARY KEY ([Cliente], [Documento]));
+    [Fecha de actualizacion] datetime NULL);
 
 -- Catalogos de clasificacion de productos
 CREATE TABLE AVI007DEP (
@@ -203,6 +212,7 @@ CREATE TABLE AVI017CLI (
     [Enviar xml por correo] bit NOT NULL DEFAULT 0,
     [UsoCFDI] varchar(4) NULL,
     [ClaveRegimenFiscal] varchar(3) NULL,
+    [Puntos acumulados] decimal(18,2) NOT NULL DEFAULT 0,
     [Usuario] varchar(50) NULL,
     [Fecha de actualizacion] datetime NULL);
 
@@ -305,7 +315,9 @@ CREATE TABLE AVI026VEN (
     [Fecha de actualizacion] datetime NULL,
     PRIMARY KEY ([Almacen], [Vendedor]));
 
--- Productos de cada almacen
+-- Productos de cada almacen: clasificacion, claves del SAT (ClaveProdServ, ClaveUnidad de
+-- SAT.dbo.SATClaveUnidad), impuesto (AVI025IMP), costo, existencia (la cambian solo las ventas y
+-- los inventarios) y los archivos de la pagina web. Su precio en cada lista esta en AVI042PLP.
 CREATE TABLE AVI015PRO (
     [Almacen] int NOT NULL,
     [Producto] int NOT NULL,
@@ -314,10 +326,238 @@ CREATE TABLE AVI015PRO (
     [Familia] int NULL,
     [Marca] int NULL,
     [Presentacion] int NULL,
-    [Precio de venta] decimal(18,2) NOT NULL DEFAULT 0,
+    [Color] int NULL,
+    [Talla] int NULL,
+    [ClaveProdServ] varchar(8) NULL,
+    [ClaveUnidad] varchar(3) NULL,
+    [Impuesto] int NULL,
+    [Costo] decimal(18,2) NOT NULL DEFAULT 0,
+    [Existencia] decimal(18,3) NOT NULL DEFAULT 0,
+    [Imagen] varchar(200) NULL,
+    [Instructivo PDF] varchar(200) NULL,
+    [Informacion tecnica PDF] varchar(200) NULL,
+    [Video] varchar(200) NULL,
+    [Pagina web] bit NOT NULL DEFAULT 0,
     [Usuario] varchar(50) NULL,
     [Fecha de actualizacion] datetime NULL,
     PRIMARY KEY ([Almacen], [Producto]));
+
+-- Precio de cada producto en cada lista de precios (AVI024PGE)
+CREATE TABLE AVI042PLP (
+    [Almacen] int NOT NULL,
+    [Producto] int NOT NULL,
+    [Lista de precios] int NOT NULL,
+    [Precio] decimal(18,2) NOT NULL DEFAULT 0,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Producto], [Lista de precios]));
+
+-- Apertura de cada caja por fecha (Fecha sin hora): fondo y si ya se cerro
+CREATE TABLE AVI027APE (
+    [Almacen] int NOT NULL,
+    [Caja] int NOT NULL,
+    [Fecha] datetime NOT NULL,
+    [Fondo] decimal(18,2) NOT NULL DEFAULT 0,
+    [Caja cerrada] bit NOT NULL DEFAULT 0,
+    [Fecha de cierre] datetime NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Caja], [Fecha]));
+
+-- Ventas: una operacion de una caja. Precios sin impuesto; Impuesto es la suma del de los
+-- renglones. Forma de pago EFECTIVO o CREDITO. Serie, Folio y UUID son los de su factura, o los
+-- de la factura global cuando Factura global = 1.
+CREATE TABLE AVI028VTA (
+    [Almacen] int NOT NULL,
+    [Caja] int NOT NULL,
+    [Operacion] int NOT NULL,
+    [Fecha] datetime NOT NULL,
+    [Cliente] int NOT NULL,
+    [Lista de precios] int NOT NULL DEFAULT 1,
+    [Subtotal] decimal(18,2) NOT NULL DEFAULT 0,
+    [Impuesto] decimal(18,2) NOT NULL DEFAULT 0,
+    [Total] decimal(18,2) NOT NULL DEFAULT 0,
+    [Forma de pago] varchar(20) NOT NULL DEFAULT 'EFECTIVO',
+    [Importe recibido] decimal(18,2) NOT NULL DEFAULT 0,
+    [Cambio] decimal(18,2) NOT NULL DEFAULT 0,
+    [Cotizacion] int NULL,
+    [Cancelada] bit NOT NULL DEFAULT 0,
+    [Fecha de cancelacion] datetime NULL,
+    [Serie] varchar(10) NULL,
+    [Folio] int NULL,
+    [UUID] varchar(36) NULL,
+    [Factura global] bit NOT NULL DEFAULT 0,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Caja], [Operacion]));
+
+-- Renglones de cada venta: Importe = Cantidad x Precio; Tasa del impuesto como fraccion (0.16)
+CREATE TABLE AVI029DVT (
+    [Almacen] int NOT NULL,
+    [Caja] int NOT NULL,
+    [Operacion] int NOT NULL,
+    [Renglon] int NOT NULL,
+    [Producto] int NOT NULL,
+    [Descripcion] varchar(100) NOT NULL,
+    [Cantidad] decimal(18,3) NOT NULL,
+    [Precio] decimal(18,2) NOT NULL,
+    [Tasa] decimal(9,4) NOT NULL DEFAULT 0,
+    [Importe] decimal(18,2) NOT NULL,
+    [Impuesto] decimal(18,2) NOT NULL DEFAULT 0,
+    PRIMARY KEY ([Almacen], [Caja], [Operacion], [Renglon]));
+
+-- Vales de caja de la apertura de esa fecha
+CREATE TABLE AVI030VAL (
+    [Almacen] int NOT NULL,
+    [Caja] int NOT NULL,
+    [Fecha] datetime NOT NULL,
+    [Vale] int NOT NULL,
+    [Concepto] varchar(100) NOT NULL,
+    [Importe] decimal(18,2) NOT NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Caja], [Fecha], [Vale]));
+
+-- Abonos a los creditos de clientes, numerados por credito
+CREATE TABLE AVI031ABO (
+    [Credito] int NOT NULL,
+    [Numero de abono] int NOT NULL,
+    [Fecha] datetime NOT NULL,
+    [Importe] decimal(18,2) NOT NULL,
+    [Forma de pago] varchar(20) NOT NULL DEFAULT 'EFECTIVO',
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Credito], [Numero de abono]));
+
+-- Pagos a los documentos de proveedores
+CREATE TABLE AVI032PAG (
+    [Proveedor] int NOT NULL,
+    [Documento] varchar(20) NOT NULL,
+    [Numero de pago] int NOT NULL,
+    [Fecha] datetime NOT NULL,
+    [Importe] decimal(18,2) NOT NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Proveedor], [Documento], [Numero de pago]));
+
+-- Domicilio de entrega de una venta
+CREATE TABLE AVI033DOM (
+    [Almacen] int NOT NULL,
+    [Caja] int NOT NULL,
+    [Operacion] int NOT NULL,
+    [Domicilio] varchar(200) NULL,
+    [EntreCalles] varchar(200) NULL,
+    [Colonia] varchar(100) NULL,
+    [Municipio] varchar(100) NULL,
+    [Estado] varchar(100) NULL,
+    [Referencia] varchar(200) NULL,
+    [Recibe] varchar(100) NULL,
+    [Observaciones] varchar(500) NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Caja], [Operacion]));
+
+-- Cotizaciones del almacen (una venta sin pago) y sus renglones, como AVI028VTA y AVI029DVT
+CREATE TABLE AVI034COT (
+    [Almacen] int NOT NULL,
+    [Cotizacion] int NOT NULL,
+    [Fecha] datetime NOT NULL,
+    [Vigencia] datetime NOT NULL,
+    [Cliente] int NOT NULL,
+    [Lista de precios] int NOT NULL DEFAULT 1,
+    [Subtotal] decimal(18,2) NOT NULL DEFAULT 0,
+    [Impuesto] decimal(18,2) NOT NULL DEFAULT 0,
+    [Total] decimal(18,2) NOT NULL DEFAULT 0,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Cotizacion]));
+
+CREATE TABLE AVI035DCO (
+    [Almacen] int NOT NULL,
+    [Cotizacion] int NOT NULL,
+    [Renglon] int NOT NULL,
+    [Producto] int NOT NULL,
+    [Descripcion] varchar(100) NOT NULL,
+    [Cantidad] decimal(18,3) NOT NULL,
+    [Precio] decimal(18,2) NOT NULL,
+    [Tasa] decimal(9,4) NOT NULL DEFAULT 0,
+    [Importe] decimal(18,2) NOT NULL,
+    [Impuesto] decimal(18,2) NOT NULL DEFAULT 0,
+    PRIMARY KEY ([Almacen], [Cotizacion], [Renglon]));
+
+-- Comprobantes (CFDI) timbrados del almacen: facturas (I), globales (Global = 1) y notas de
+-- credito (E, con su UUID relacionado). XML es el comprobante timbrado; Acuse el de su cancelacion.
+CREATE TABLE AVI036FAC (
+    [Almacen] int NOT NULL,
+    [Serie] varchar(10) NOT NULL,
+    [Folio] int NOT NULL,
+    [UUID] varchar(36) NOT NULL,
+    [Fecha] datetime NOT NULL,
+    [Tipo de comprobante] varchar(1) NOT NULL DEFAULT 'I',
+    [Global] bit NOT NULL DEFAULT 0,
+    [Cliente] int NULL,
+    [RFC] varchar(13) NULL,
+    [Nombre] varchar(254) NULL,
+    [Metodo de pago] varchar(3) NULL,
+    [Total] decimal(18,2) NOT NULL DEFAULT 0,
+    [UUID relacionado] varchar(36) NULL,
+    [XML] nvarchar(max) NOT NULL,
+    [Cancelada] bit NOT NULL DEFAULT 0,
+    [Motivo de cancelacion] varchar(2) NULL,
+    [Folio sustitucion] varchar(36) NULL,
+    [Acuse] nvarchar(max) NULL,
+    [Fecha de cancelacion] datetime NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Serie], [Folio]));
+
+-- Archivos (PDF, XML, CXML) de la factura de una venta y del complemento de pago de un abono
+CREATE TABLE AVI037ARV (
+    [Almacen] int NOT NULL,
+    [Caja] int NOT NULL,
+    [Operacion] int NOT NULL,
+    [Tipo] varchar(4) NOT NULL,
+    [Nombre] varchar(200) NOT NULL,
+    [Archivo] varbinary(max) NOT NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Caja], [Operacion], [Tipo]));
+
+CREATE TABLE AVI038ARA (
+    [Credito] int NOT NULL,
+    [Numero de abono] int NOT NULL,
+    [Tipo] varchar(4) NOT NULL,
+    [Nombre] varchar(200) NOT NULL,
+    [Archivo] varbinary(max) NOT NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Credito], [Numero de abono], [Tipo]));
+
+-- Inventarios fisicos del almacen (abierto mientras Aplicado = 0) y lo contado de cada producto,
+-- con la existencia y el costo de antes y la existencia de despues de aplicarlo
+CREATE TABLE AVI040INV (
+    [Almacen] int NOT NULL,
+    [Inventario] int NOT NULL,
+    [Fecha] datetime NOT NULL,
+    [Descripcion] varchar(100) NOT NULL,
+    [Departamento] int NULL,
+    [Aplicado] bit NOT NULL DEFAULT 0,
+    [Fecha de aplicacion] datetime NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Inventario]));
+
+CREATE TABLE AVI041DIN (
+    [Almacen] int NOT NULL,
+    [Inventario] int NOT NULL,
+    [Producto] int NOT NULL,
+    [Cantidad contada] decimal(18,3) NOT NULL DEFAULT 0,
+    [Existencia anterior] decimal(18,3) NULL,
+    [Existencia posterior] decimal(18,3) NULL,
+    [Costo] decimal(18,2) NULL,
+    [Usuario] varchar(50) NULL,
+    [Fecha de actualizacion] datetime NULL,
+    PRIMARY KEY ([Almacen], [Inventario], [Producto]));
 GO
 
 -- Reportes por clasificacion: cada catalogo por nombre y por numero
@@ -370,10 +610,10 @@ CREATE PROCEDURE sp_TallasPorNumero AS
 SELECT [Talla], [Descripcion], [Medida abreviada] FROM AVI046TAL ORDER BY [Talla]
 GO
 CREATE PROCEDURE sp_ProductosPorAlmacenYNombreSC @Almacen int AS
-SELECT [Producto], [Descripcion], [Departamento], [Familia], [Marca], [Presentacion], [Precio de venta] FROM AVI015PRO WHERE [Almacen] = @Almacen ORDER BY [Descripcion]
+SELECT [Producto], [Descripcion], [Departamento], [Familia], [Marca], [Presentacion], [Costo], [Existencia] FROM AVI015PRO WHERE [Almacen] = @Almacen ORDER BY [Descripcion]
 GO
 CREATE PROCEDURE sp_ProductosPorAlmacenYNumeroSC @Almacen int AS
-SELECT [Producto], [Descripcion], [Departamento], [Familia], [Marca], [Presentacion], [Precio de venta] FROM AVI015PRO WHERE [Almacen] = @Almacen ORDER BY [Producto]
+SELECT [Producto], [Descripcion], [Departamento], [Familia], [Marca], [Presentacion], [Costo], [Existencia] FROM AVI015PRO WHERE [Almacen] = @Almacen ORDER BY [Producto]
 GO
 CREATE PROCEDURE sp_BancosPorNombre AS
 SELECT [Banco], [Descripcion], [RazonSocial] FROM SAT.dbo.SATBancos ORDER BY [Descripcion]
