@@ -1,9 +1,13 @@
 Namespace aviCXCDiaria
 
-    ' Control del trabajo «Cobranza diaria». Ningún issue lo llena todavía: solo declara lo que el programa usa.
+    ' Cobranza diaria: los creditos de clientes vencidos o que vencen en la fecha, con su saldo.
     Public Class ucCXCDiaria
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucVencimientosBase
 
         Public Property FacturacionDePrueba As Boolean
+
+        Public Sub New()
+            MyBase.New("AVI011CXC", "rptCXCDiaria.rpt")
+        End Sub
     End Class
 End Namespace

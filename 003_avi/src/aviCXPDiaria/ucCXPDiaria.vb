@@ -1,8 +1,11 @@
 Namespace aviCXPDiaria
 
-    ' Control del trabajo «Pagos diarios». Ningún issue lo llena todavía: solo declara lo que el programa usa.
+    ' Pagos diarios: los documentos de proveedores vencidos o que vencen en la fecha, con su saldo.
     Public Class ucCXPDiaria
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucVencimientosBase
 
+        Public Sub New()
+            MyBase.New("AVI010CXP", "rptCXPDiaria.rpt")
+        End Sub
     End Class
 End Namespace

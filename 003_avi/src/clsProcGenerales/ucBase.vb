@@ -14,6 +14,11 @@ Namespace clsProcGenerales
             Me.Size = New Size(800, 600)
         End Sub
 
+        ' Un calendario de fecha corta con ese dia.
+        Protected Shared Function Calendario(ByVal Dia As Date) As DateTimePicker
+            Return New DateTimePicker With {.Format = DateTimePickerFormat.Short, .Width = 110, .Value = Dia}
+        End Function
+
         Public Overridable Sub InicializarControl()
             ' Cada control que tiene trabajo propio la sobreescribe.
         End Sub
