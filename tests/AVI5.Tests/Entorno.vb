@@ -8,6 +8,9 @@ Module Entorno
     ReadOnly Property Puerto As String = If(Environment.GetEnvironmentVariable("AVI5_SQL_PUERTO"), "14330")
     ReadOnly Property Servidor As String = "127.0.0.1," & Puerto
     Public Const BaseDeDatos As String = "AVI5"
+    ' El servidor FTP de la pagina web que arranca tests/run (usuario y contraseña avi5) y su carpeta raiz.
+    ReadOnly Property PuertoFTP As String = If(Environment.GetEnvironmentVariable("AVI5_FTP_PUERTO"), "14331")
+    ReadOnly Property CarpetaFTP As String = Environment.GetEnvironmentVariable("AVI5_FTP_CARPETA")
 
     ''' <summary>Ejecuta SQL de preparacion en una base del servidor de pruebas.</summary>
     Sub Ejecuta(Bdd As String, Sql As String, ParamArray Parametros() As Object)

@@ -5,7 +5,9 @@ Namespace clsProcGenerales
     ' siguiente), lo cambian (3) o lo borran (4, con confirmacion). Al grabar se escriben Usuario
     ' (NombreDeUsuario) y Fecha de actualizacion. CerrarElControl avisa que el editor termino.
     ' Cada editor solo nombra su tabla, su clave y sus campos; la marca al final del nombre del
-    ' campo dice como se captura: * requerido, ? si/no, # entero, $ importe, @ fecha (opcional).
+    ' campo dice como se captura: * requerido, ? si/no, # entero, $ importe, @ fecha (opcional);
+    ' "Campo=Tabla" se elige de ese catalogo (cboCatalogo) y "Campo=Tabla/Otro" solo entre los
+    ' renglones del valor elegido en el campo Otro (familias del departamento).
     ' Una clave marcada con * la escribe el usuario en vez de ser la siguiente.
     Public Class ucEditorBase
         Inherits ucBase
@@ -36,7 +38,7 @@ Namespace clsProcGenerales
         End Sub
 
         Protected Shared Function Columna(ByVal Campo As String) As String
-            Return Campo.TrimEnd("*"c, "?"c, "#"c, "$"c, "@"c)
+            Return Campo.Split("="c)(0).TrimEnd("*"c, "?"c, "#"c, "$"c, "@"c)
         End Function
 
         Public Overrides Sub InicializarControl()
@@ -60,8 +62,9 @@ Namespace clsProcGenerales
             Dim Elementos As New List(Of Object)({Adicionales(0), Adicionales(1)})
             Cajas.Clear()
             For Each Campo As String In Campos
-                Dim Caja As Control
-                Select Case Campo.Last
+                Dim Caja As Control, Catalogo() As String = (Campo & "=").Split("="c, "/"c)
+                Select Case If(Catalogo(1) > "", "="c, Campo.Last)
+                    Case "="c : Caja = New cboCatalogo(Servidor, BaseDeDatos, Catalogo(1), Columna(Campo), If(Catalogo(2) > "", Cajas(Catalogo(2)), Nothing))
                     Case "?"c : Caja = New CheckBox
                     Case "#"c : Caja = New NumericUpDown With {.Maximum = Integer.MaxValue, .Minimum = 0}
                     Case "$"c : Caja = New NumericUpDown With {.Maximum = 999999999, .DecimalPlaces = 2}
@@ -85,6 +88,7 @@ Namespace clsProcGenerales
             For Each Caja As Control In Cajas.Values
                 Muestra(Caja, DBNull.Value)
             Next
+            Mostrado()
         End Sub
 
         ' Pone en los controles los valores del renglon con esa clave.
@@ -95,10 +99,20 @@ Namespace clsProcGenerales
             For Each Par In Cajas
                 Muestra(Par.Value, Renglon(Par.Key))
             Next
+            Mostrado()
+        End Sub
+
+        ' Los editores con datos fuera de su tabla los muestran (Mostrado, con el registro ya en
+        ' los campos) y los graban (Grabado, despues de dar de alta, cambiar o borrar el registro).
+        Protected Overridable Sub Mostrado()
+        End Sub
+
+        Protected Overridable Sub Grabado()
         End Sub
 
         Private Shared Sub Muestra(ByVal Caja As Control, ByVal Valor As Object)
             Select Case True
+                Case TypeOf Caja Is cboCatalogo : CType(Caja, cboCatalogo).Valor = Valor
                 Case TypeOf Caja Is CheckBox : CType(Caja, CheckBox).Checked = Not IsDBNull(Valor) AndAlso CBool(Valor)
                 Case TypeOf Caja Is NumericUpDown : CType(Caja, NumericUpDown).Value = If(IsDBNull(Valor), 0, CDec(Valor))
                 Case TypeOf Caja Is DateTimePicker
@@ -110,6 +124,7 @@ Namespace clsProcGenerales
 
         Private Shared Function ValorDe(ByVal Caja As Control) As Object
             Select Case True
+                Case TypeOf Caja Is cboCatalogo : Return CType(Caja, cboCatalogo).Valor
                 Case TypeOf Caja Is CheckBox : Return CType(Caja, CheckBox).Checked
                 Case TypeOf Caja Is NumericUpDown : Return CType(Caja, NumericUpDown).Value
                 Case TypeOf Caja Is DateTimePicker : Return If(CType(Caja, DateTimePicker).Checked, CObj(CType(Caja, DateTimePicker).Value.Date), DBNull.Value)
@@ -120,7 +135,7 @@ Namespace clsProcGenerales
         ' Da de alta (2), cambia (3) o borra (4) el registro de la clave mostrada. Regresa True si
         ' lo hizo; un campo requerido vacio, un borrado no confirmado o un error lo impiden.
         Protected Function Graba() As Boolean
-            Dim Requeridos As New List(Of String)(From Campo In Campos Where Campo.EndsWith("*") Select Columna(Campo))
+            Dim Requeridos As New List(Of String)(From Campo In Campos Where Campo.Split("="c)(0).EndsWith("*") Select Columna(Campo))
             If ClaveCapturada Then Requeridos.Insert(0, Llave)
             For Each Requerido As String In Requeridos
                 Dim Caja As Control = If(Requerido = Llave, txtClave, Cajas(Requerido))
@@ -141,6 +156,7 @@ Namespace clsProcGenerales
             End If
             Try
                 clsAVI5.clsAccesarBdD.GrabaRegistro(Servidor, BaseDeDatos, Tabla, Llave, If(ClaveCapturada, CObj(txtClave.Text.Trim), CInt(txtClave.Text)), LlaveFija, ValorFijo, Valores, ProcesoDeOperacion)
+                Grabado()
                 Return True
             Catch ex As Exception
                 MsgBox("No se grabó el registro. " & ex.Message, MsgBoxStyle.Critical, "ERROR AL GRABAR")
