@@ -202,6 +202,7 @@ Public Class ProductosTests
         Dim Vistas = Responder(Paso("ACTUALIZA DESDE EXCEL"), Paso("ACTUALIZA DESDE EXCEL"))
         Campo(f, "Archivo").Text = Libro({"Clave", "Descripcion"}, {1, "SIN CLAVE"})
         Clic(f, "Actualizar")
+        Assert.Equal({"UNO", "DOS"}, Datos("SELECT Descripcion FROM AVI015PRO ORDER BY Producto"))
         Campo(f, "Archivo").Text = Libro({"Producto", "Descripcion", "Costo", "MENUDEO"}, {1, "UNO NUEVO", 12.5, 16}, {999, "NO EXISTE", 1, 1}, {2, "DOS NUEVO", 21, 27})
         Clic(f, "Vista previa")
         Assert.Equal(3, Controles(Of DataGridView)(f)(0).Rows.Count)
