@@ -1,8 +1,12 @@
 Namespace aviInventarios
 
-    ' Control del trabajo «Reporte de inventario aplicado». Ningún issue lo llena todavía: solo declara lo que el programa usa.
+    ' Reporte de un inventario aplicado: la verificacion (ucRptInvFisico) con la existencia de
+    ' antes, lo contado, la diferencia y su valor al costo de entonces.
     Public Class ucRptInvAplicado
-        Inherits clsProcGenerales.ucBase
+        Inherits ucRptInvFisico
 
+        Public Sub New()
+            MyBase.New(True)
+        End Sub
     End Class
 End Namespace
