@@ -67,7 +67,9 @@ Public Class InventariosTests
         Dim Vistas = Responder(Paso("APLICAR INVENTARIO", Sub(d) Clic(d, "Yes")), Paso("INVENTARIO APLICADO"))
         Clic(f, "Aplicar")
         Assert.Equal(2, Vistas.Count)
-        Assert.Equal("8 3 5 7", Existencias())
+        f.Close()
+        f = Abre(Ventana.ProdProdCatalogo)
+        Assert.Equal({"8", "3", "5", "7"}, Controles(Of DataGridView)(f)(0).Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("Existencia").Value).ToString("0.##")))
         f.Close()
 
         f = Abre(Ventana.ProdInvReporte)
