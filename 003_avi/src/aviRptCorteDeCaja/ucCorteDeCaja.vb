@@ -1,9 +1,23 @@
 Namespace aviRptCorteDeCaja
 
-    ' Control del trabajo «Corte de caja». Ningún issue lo llena todavía: solo declara lo que el programa usa.
+    ' Corte de la caja en una fecha (hoy al abrir): fondo, ventas por forma de pago, vales, ventas
+    ' canceladas y el efectivo que debe haber en la caja.
     Public Class ucCorteDeCaja
-        Inherits clsProcGenerales.ucBase
+        Inherits clsProcGenerales.ucReporteBase
 
         Public Property Caja As Integer
+        Private ReadOnly dtpFecha As New DateTimePicker With {.Format = DateTimePickerFormat.Short}
+
+        Public Sub New()
+            AgregaFiltros("Fecha", dtpFecha)
+        End Sub
+
+        Protected Overrides Function Reporte() As String
+            Return "rptCorteDeCaja.rpt"
+        End Function
+
+        Protected Overrides Function Datos() As DataTable
+            Return clsAVI5.clsMantOpCaja.Corte(Servidor, BaseDeDatos, Almacen, Caja, dtpFecha.Value)
+        End Function
     End Class
 End Namespace

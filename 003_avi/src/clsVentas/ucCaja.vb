@@ -1,35 +1,75 @@
 Namespace clsVentas
 
-    ' Control del trabajo «Operar caja». Ningún issue lo llena todavía: solo declara lo que el programa usa.
+    ' La caja: la venta (ucVentaBase) y su pago en efectivo (importe recibido y cambio) o a
+    ' credito (solo con limite de credito y credito disponible; queda por cobrar en AVI011CXC).
+    ' Al cobrar numera la operacion, graba la venta, baja la existencia y muestra el ticket.
     Public Class ucCaja
-        Inherits clsProcGenerales.ucBase
+        Inherits ucVentaBase
 
         Public Property Caja As Integer
-        Public Property ManejaSistemaDePuntos As Boolean
         Public Property VersionDeDemostracion As Boolean
-        Public Property Usuario As String
-        Public Property Password As String
-        Public Property WSLocal As Boolean
-        Public Property Prefijo As String
         Public Property RutaDeReportes As String
-        Public Property VigenciaDeCotizacionesEnDias As Integer
         Public Property RFCAlmacen As Object
         Public Property CERAlmacen As Object
         Public Property Ticket5880 As Boolean
-        Public Property ClienteGenerico As Integer
-        Public Property IVAEnTodosLosProductos As Boolean
         Public Property VersionFactura As String
 
-        Public Sub LecturasYAsignacionesIniciales()
-            ' Pendiente: trabajo «Operar caja» (sin issue).
+        Private ReadOnly cbFormaDePago As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
+        Private WithEvents txtRecibido As New TextBox With {.Width = 100}
+        Private ReadOnly txtCambio As New TextBox With {.Width = 100, .ReadOnly = True}
+        Private WithEvents btnCobrar As New Button With {.Text = "Cobrar"}
+
+        Public Sub New()
+            cbFormaDePago.Items.AddRange({"EFECTIVO", "CREDITO"})
         End Sub
 
-        Public Sub ControlesEnInicioDeOperacion()
-            ' Pendiente: trabajo «Operar caja» (sin issue).
+        Protected Overrides Function Pago() As Object()
+            Return {"Forma de pago", cbFormaDePago, "Importe recibido", txtRecibido, "Cambio", txtCambio, "", btnCobrar}
+        End Function
+
+        Public Overrides Sub ControlesEnInicioDeOperacion()
+            cbFormaDePago.SelectedIndex = 0
+            txtRecibido.Text = ""
+            MyBase.ControlesEnInicioDeOperacion()
         End Sub
 
-        Public Sub CargarPelicula()
-            ' Pendiente: trabajo «Operar caja» (sin issue).
+        ' Los totales y el cambio del importe recibido.
+        Protected Overrides Sub Totales()
+            MyBase.Totales()
+            Dim Recibido As Decimal
+            txtCambio.Text = If(Decimal.TryParse(txtRecibido.Text, Recibido) AndAlso Recibido >= Total, Format(Recibido - Total, "#,##0.00"), "")
+        End Sub
+
+        Private Sub txtRecibido_TextChanged(sender As Object, e As EventArgs) Handles txtRecibido.TextChanged
+            Totales()
+        End Sub
+
+        Private Sub btnCobrar_Click(sender As Object, e As EventArgs) Handles btnCobrar.Click
+            If Not HayRenglones() Then Exit Sub
+            Dim Credito As Boolean = cbFormaDePago.Text = "CREDITO"
+            Dim Recibido As Decimal = 0
+            If Credito Then
+                If Disponible < Total Then
+                    MsgBox("El cliente " & Cliente & " no tiene credito disponible para esta venta. Disponible: " & Format(Disponible, "#,##0.00"), MsgBoxStyle.Exclamation, "CREDITO INSUFICIENTE")
+                    Exit Sub
+                End If
+            ElseIf Not Decimal.TryParse(txtRecibido.Text, Recibido) OrElse Recibido < Total Then
+                MsgBox("El importe recibido es menor que el total de la venta.", MsgBoxStyle.Exclamation, "IMPORTE INSUFICIENTE")
+                Exit Sub
+            End If
+            Dim Fecha As Date = Now, Operacion As Integer
+            Try
+                Operacion = clsAVI5.clsMantOpCaja.SiguienteOperacion(Servidor, BaseDeDatos, Almacen, Caja)
+                GrabaDocumento("AVI028VTA", "Operacion", Operacion, "AVI029DVT", New Dictionary(Of String, Object) From {{"Caja", Caja}},
+                               New Dictionary(Of String, Object) From {{"Fecha", Fecha}, {"Forma de pago", cbFormaDePago.Text}, {"Importe recibido", Recibido}, {"Cambio", If(Credito, 0, Recibido - Total)}})
+                clsAVI5.clsMantOpCaja.RebajaExistencias(Servidor, BaseDeDatos, Almacen, Renglones)
+                If Credito Then clsAVI5.clsMantCXC.AgregaCredito(Servidor, BaseDeDatos, Cliente, Almacen, Caja, Operacion, Fecha, Total, NombreDeUsuario)
+            Catch ex As Exception
+                MsgBox("No se grabó la venta. " & ex.Message, MsgBoxStyle.Critical, "ERROR AL GRABAR")
+                Exit Sub
+            End Try
+            clsImprimirTicket.clsImprimirTicket.Muestra(Servidor, BaseDeDatos, Almacen, Caja, Operacion, Ticket5880, RutaDeReportes, Prefijo)
+            ControlesEnInicioDeOperacion()
         End Sub
     End Class
 End Namespace
