@@ -1,33 +1,19 @@
 Namespace clsVentas
 
-    ' Control del trabajo «Cotizar». Ningún issue lo llena todavía: solo declara lo que el programa usa.
+    ' Control del trabajo «Cotizar»: el cliente, los renglones y los totales vienen de la base de la
+    ' venta (ucVentaBase); la cotizacion y su grabado (AVI034COT/AVI035DCO, sin pago) son de su issue.
     Public Class ucCotizador
-        Inherits clsProcGenerales.ucBase
+        Inherits ucVentaBase
 
-        Public Property ManejaSistemaDePuntos As Boolean
         Public Property ImprimirHojaOTicket As String
-        Public Property Usuario As String
-        Public Property Password As String
-        Public Property WSLocal As Boolean
-        Public Property Prefijo As String
-        Public Property VigenciaDeCotizacionesEnDias As Integer
-        Public Property ClienteGenerico As Integer
-        Public Property IVAEnTodosLosProductos As Boolean
 
-        Public Sub LecturasYAsignacionesIniciales()
-            ' Pendiente: trabajo «Cotizar» (sin issue).
-        End Sub
-
-        Public Sub ControlesEnInicioDeOperacion()
-            ' Pendiente: trabajo «Cotizar» (sin issue).
-        End Sub
+        Protected Overrides Function Pago() As Object()
+            ' Pendiente: trabajo «Cotizar» (issue 12).
+            Return {}
+        End Function
 
         Public Sub BotonesInicioDeOperacion()
-            ' Pendiente: trabajo «Cotizar» (sin issue).
-        End Sub
-
-        Public Sub CargarPelicula()
-            ' Pendiente: trabajo «Cotizar» (sin issue).
+            ' Pendiente: trabajo «Cotizar» (issue 12).
         End Sub
     End Class
 End Namespace
