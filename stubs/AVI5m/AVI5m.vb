@@ -3,7 +3,7 @@
 ' DSInfoOperarCajaCotizacion. Lee la base de la tienda que recibe, en el servidor que recibe, y
 ' regresa el DataSet con EstadoCaja ("Caja cerrada" de la apertura de la caja en FechaBusqueda; sin
 ' renglon si no se abrio) y Usuario (Perfil = la clave del usuario si Usuario y Password son los
-' suyos; sin renglon si no). Se arranca con: mono AVI5m.exe --port P (ver README).
+' suyos; sin renglon si no); FechaLocal no cambia la busqueda. Se arranca con: mono AVI5m.exe --port P (ver README).
 Imports System.Data.SqlClient
 Imports System.Net
 Imports System.Xml

@@ -41,6 +41,12 @@ Public Class CajaTests
         Clic(f, "Agregar")
     End Sub
 
+    ' Como el usuario que escribe el cliente y da Enter.
+    Private Sub Cliente(f As Form, Numero As String)
+        Campo(f, "Cliente").Text = Numero
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Campo(f, "Cliente"), {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
     ' El ticket que abrio el cobro: su titulo y sus renglones (descripcion e importe).
     Private Function Ticket() As (Titulo As String, Renglones As String())
         Dim t = Application.OpenForms.Cast(Of Form).Last(Function(x) x.Text.StartsWith("Ticket 002-"))
@@ -133,8 +139,7 @@ Public Class CajaTests
         ' En 58 mm, con IVA en todos los productos y el precio de la lista del cliente.
         Ticket5880 = True : IVAEnTodosLosProductos = True
         f = Abre(Ventana.VtasVtasOCaja)
-        Campo(f, "Cliente").Text = "2"
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Campo(f, "Cliente"), {New KeyEventArgs(Keys.Enter)})
+        Cliente(f, "2")
         Agrega(f, "2", "1")
         Campo(f, "Importe recibido").Text = "27.84"
         Clic(f, "Cobrar")
@@ -151,21 +156,16 @@ Public Class CajaTests
         ManejaSistemaDePuntos = True
         Ejecuta(BaseDeDatos, "INSERT INTO AVI011CXC (Credito, Cliente, Documento, Importe, [Fecha de vencimiento], Saldo) VALUES (7, 2, 'ANTERIOR', 30, @f, 30)", "@f", Today)
         Dim f = Abre(Ventana.VtasVtasOCaja)
-        Dim Cliente = Campo(f, "Cliente")
-        Dim Enter = Sub() GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Cliente, {New KeyEventArgs(Keys.Enter)})
         Dim Vistas = Responder(Paso("CLIENTE NO ENCONTRADO"), Paso("CREDITO INSUFICIENTE"), Paso("CREDITO INSUFICIENTE"))
-        Cliente.Text = "77"
-        Enter()
-        Assert.Equal({"1", "PUBLICO EN GENERAL"}, {Cliente.Text, Campo(f, "Nombre").Text})
+        Cliente(f, "77")
+        Assert.Equal({"1", "PUBLICO EN GENERAL"}, {Campo(f, "Cliente").Text, Campo(f, "Nombre").Text})
         Agrega(f, "1", "1")
         Campo(f, "Forma de pago").Text = "CREDITO"
         Clic(f, "Cobrar")
         f.Close()
 
         f = Abre(Ventana.VtasVtasOCaja)
-        Cliente = Campo(f, "Cliente")
-        Cliente.Text = "2"
-        Enter()
+        Cliente(f, "2")
         Assert.Equal({"ESCUELA PRIMARIA", "2", "70.00", "12.50"}, {"Nombre", "Lista de precios", "Credito disponible", "Puntos acumulados"}.Select(Function(e) Campo(f, e).Text))
         Agrega(f, "2", "2")
         Campo(f, "Forma de pago").Text = "CREDITO"
@@ -174,8 +174,7 @@ Public Class CajaTests
         Dim Credito = Consulta("SELECT Credito, Cliente, Caja, Operacion, Importe, Saldo, [Fecha de vencimiento] FROM AVI011CXC WHERE Credito <> 7").Rows.Cast(Of DataRow).Single
         Assert.Equal({"8", "2", "2", "1", "48.00", "48.00"}, Credito.ItemArray.Take(6).Select(Function(v) If(TypeOf v Is Decimal, Format(v, "0.00"), CStr(v))))
         Assert.Equal(Today.AddDays(clsAVI5.clsMantCXC.DiasDeCredito), CDate(Credito(6)))
-        Cliente.Text = "2"
-        Enter()
+        Cliente(f, "2")
         Assert.Equal("22.00", Campo(f, "Credito disponible").Text)
         Agrega(f, "2", "1")
         Campo(f, "Forma de pago").Text = "CREDITO"
