@@ -54,7 +54,8 @@ Module AVI5m
 
     Function DSInfoOperarCajaCotizacion(ByVal Usuario As String, ByVal Password As String, ByVal BaseDeDatos As String, ByVal Servidor As String, ByVal Almacen As Integer, ByVal Caja As Integer, ByVal FechaLocal As Boolean, ByVal FechaBusqueda As String) As DataSet
         Dim ds As New DataSet("Informacion")
-        Using cnx As New SqlConnection("Data Source=" & Servidor & ";Initial Catalog=" & BaseDeDatos & ";User Id=sa;Password=<PASSWORD>")
+        ' Sin conexiones guardadas: cada llamada puede nombrar otro servidor, o uno arrancado de nuevo.
+        Using cnx As New SqlConnection("Data Source=" & Servidor & ";Initial Catalog=" & BaseDeDatos & ";User Id=sa;Password=<PASSWORD>;Pooling=false")
             Lee(ds, "EstadoCaja", cnx, "SELECT [Caja cerrada] FROM AVI027APE WHERE [Almacen] = @Almacen AND [Caja] = @Caja AND [Fecha] = @Fecha",
                 "@Almacen", Almacen, "@Caja", Caja, "@Fecha", Date.ParseExact(FechaBusqueda, "yyyy-MM-dd", Nothing))
             Lee(ds, "Usuario", cnx, "SELECT [Clave] AS [Perfil] FROM AVI003USU WHERE [Clave] = @Usuario AND [Password] = @Password",
