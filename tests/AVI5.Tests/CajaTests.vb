@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports AVI5
 Imports CrystalDecisions.Windows.Forms
 Imports Xunit
@@ -29,22 +28,6 @@ Public Class CajaTests
         Ejecuta(BaseDeDatos, "INSERT INTO AVI025IMP (Impuesto, Descripcion, Tasa) VALUES (1, 'IVA', 0.16), (2, 'EXENTO', 0)")
         Ejecuta(BaseDeDatos, "INSERT INTO AVI015PRO (Almacen, Producto, Descripcion, Impuesto, Existencia) VALUES (81, 1, 'LAPIZ', 1, 100), (81, 2, 'CUADERNO', 2, 50), (81, 3, 'GOMA', 1, 20)")
         Ejecuta(BaseDeDatos, "INSERT INTO AVI042PLP (Almacen, Producto, [Lista de precios], Precio) VALUES (81, 1, 1, 10), (81, 2, 1, 25.5), (81, 3, 1, 4.25), (81, 1, 2, 9), (81, 2, 2, 24), (81, 3, 2, 4)")
-    End Sub
-
-    Private Sub Abierta(Fondo As Decimal)
-        Ejecuta(BaseDeDatos, "INSERT INTO AVI027APE (Almacen, Caja, Fecha, Fondo) VALUES (81, 2, @f, @fondo)", "@f", Today, "@fondo", Fondo)
-    End Sub
-
-    Private Sub Agrega(f As Form, Producto As String, Cantidad As String)
-        Campo(f, "Producto").Text = Producto
-        Campo(f, "Cantidad").Text = Cantidad
-        Clic(f, "Agregar")
-    End Sub
-
-    ' Como el usuario que escribe el cliente y da Enter.
-    Private Sub Cliente(f As Form, Numero As String)
-        Campo(f, "Cliente").Text = Numero
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Campo(f, "Cliente"), {New KeyEventArgs(Keys.Enter)})
     End Sub
 
     ' El ticket que abrio el cobro: su titulo y sus renglones (descripcion e importe).
@@ -106,7 +89,7 @@ Public Class CajaTests
 
     <Fact>
     Public Sub UnaVentaEnEfectivoSeGrabaBajaLaExistenciaYMuestraElTicket()
-        Abierta(500)
+        AbreCajaHoy(500)
         Ejecuta(BaseDeDatos, "INSERT INTO AVI020MEM (Membrete, Descripcion) VALUES (1, 'UTILES ESCOLARES')")
         Ejecuta(BaseDeDatos, "INSERT INTO AVI021LEY (Leyenda, Descripcion) VALUES (1, 'GRACIAS POR SU COMPRA')")
         Dim f = Abre(Ventana.VtasVtasOCaja)
@@ -139,7 +122,7 @@ Public Class CajaTests
         ' En 58 mm, con IVA en todos los productos y el precio de la lista del cliente.
         Ticket5880 = True : IVAEnTodosLosProductos = True
         f = Abre(Ventana.VtasVtasOCaja)
-        Cliente(f, "2")
+        EligeCliente(f, "2")
         Agrega(f, "2", "1")
         Campo(f, "Importe recibido").Text = "27.84"
         Clic(f, "Cobrar")
@@ -152,12 +135,12 @@ Public Class CajaTests
 
     <Fact>
     Public Sub UnaVentaACreditoQuedaPorCobrarSoloConCreditoDisponible()
-        Abierta(0)
+        AbreCajaHoy(0)
         ManejaSistemaDePuntos = True
         Ejecuta(BaseDeDatos, "INSERT INTO AVI011CXC (Credito, Cliente, Documento, Importe, [Fecha de vencimiento], Saldo) VALUES (7, 2, 'ANTERIOR', 30, @f, 30)", "@f", Today)
         Dim f = Abre(Ventana.VtasVtasOCaja)
         Dim Vistas = Responder(Paso("CLIENTE NO ENCONTRADO"), Paso("CREDITO INSUFICIENTE"), Paso("CREDITO INSUFICIENTE"))
-        Cliente(f, "77")
+        EligeCliente(f, "77")
         Assert.Equal({"1", "PUBLICO EN GENERAL"}, {Campo(f, "Cliente").Text, Campo(f, "Nombre").Text})
         Agrega(f, "1", "1")
         Campo(f, "Forma de pago").Text = "CREDITO"
@@ -165,7 +148,7 @@ Public Class CajaTests
         f.Close()
 
         f = Abre(Ventana.VtasVtasOCaja)
-        Cliente(f, "2")
+        EligeCliente(f, "2")
         Assert.Equal({"ESCUELA PRIMARIA", "2", "70.00", "12.50"}, {"Nombre", "Lista de precios", "Credito disponible", "Puntos acumulados"}.Select(Function(e) Campo(f, e).Text))
         Agrega(f, "2", "2")
         Campo(f, "Forma de pago").Text = "CREDITO"
@@ -174,7 +157,7 @@ Public Class CajaTests
         Dim Credito = Consulta("SELECT Credito, Cliente, Caja, Operacion, Importe, Saldo, [Fecha de vencimiento] FROM AVI011CXC WHERE Credito <> 7").Rows.Cast(Of DataRow).Single
         Assert.Equal({"8", "2", "2", "1", "48.00", "48.00"}, Credito.ItemArray.Take(6).Select(Function(v) If(TypeOf v Is Decimal, Format(v, "0.00"), CStr(v))))
         Assert.Equal(Today.AddDays(clsAVI5.clsMantCXC.DiasDeCredito), CDate(Credito(6)))
-        Cliente(f, "2")
+        EligeCliente(f, "2")
         Assert.Equal("22.00", Campo(f, "Credito disponible").Text)
         Agrega(f, "2", "1")
         Campo(f, "Forma de pago").Text = "CREDITO"
@@ -187,7 +170,7 @@ Public Class CajaTests
 
     <Fact>
     Public Sub LosValesCuentanEnElCorteDeCaja()
-        Abierta(500)
+        AbreCajaHoy(500)
         For Each v In {(1, "EFECTIVO", 105.52, 0), (2, "CREDITO", 48.0, 0), (3, "EFECTIVO", 30.0, 1)}
             Ejecuta(BaseDeDatos, "INSERT INTO AVI028VTA (Almacen, Caja, Operacion, Fecha, Cliente, Total, [Forma de pago], Cancelada) VALUES (81, 2, @o, @f, 1, @t, @p, @c)",
                     "@o", v.Item1, "@f", Now, "@t", v.Item3, "@p", v.Item2, "@c", v.Item4)

@@ -54,9 +54,29 @@ Public Class CuentasTests
         Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) If(TypeOf r.Cells(Columna).Value Is Decimal, CDec(r.Cells(Columna).Value).ToString("0.00"), Convert.ToString(r.Cells(Columna).Value))).ToArray
     End Function
 
+    ' Una venta a credito por la caja (Operar Caja): un producto de 100 al cliente 9101, que tiene
+    ' limite de credito. Regresa su credito, que vence a los DiasDeCredito.
+    Private Function VentaPorLaCaja() As Integer
+        Caja = 9 : ClienteGenerico = 1 : gUsuario = "cajero" : gPassword = "c"
+        CreaAlmacen(71, "Tienda Centro")
+        CreaUsuario("cajero", "c", 5)
+        For Each Tabla In {"AVI027APE", "AVI028VTA", "AVI029DVT"}
+            Ejecuta(BaseDeDatos, "DELETE FROM " & Tabla & " WHERE Almacen = 71 AND Caja = 9")
+        Next
+        AbreCajaHoy(0)
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI017CLI WHERE Cliente = 9101")
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI017CLI (Cliente, Nombre, [Limite de credito]) VALUES (9101, 'CLIENTE 9101', 500)")
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI015PRO WHERE Almacen = 71 AND Producto = 9101")
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI042PLP WHERE Almacen = 71 AND Producto = 9101")
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI015PRO (Almacen, Producto, Descripcion, Existencia) VALUES (71, 9101, 'SERVICIO', 10)")
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI042PLP (Almacen, Producto, [Lista de precios], Precio) VALUES (71, 9101, 1, 100)")
+        Dim Operacion = Vende(9101, "CREDITO", 9101, 1)
+        Return CInt(clsAVI5.clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT Credito FROM AVI011CXC WHERE Almacen = 71 AND Caja = 9 AND Operacion = @o", "@o", Operacion).Rows(0)(0))
+    End Function
+
     <Fact>
     Public Sub UnaVentaACreditoSeAbonaHastaCeroYSaleDeLaCobranza()
-        Dim Credito = VentaACredito(9101, 100D, Now, Today)
+        Dim Credito = VentaPorLaCaja()
         Dim f = Abre(Ventana.TerCliCPCobrar)
         Dim Clientes = CType(Campo(f, "Cliente"), ComboBox)
         Clientes.SelectedIndex = Clientes.Items.IndexOf("CLIENTE 9101")
@@ -68,6 +88,8 @@ Public Class CuentasTests
         Captura(f, "Importe del abono", "Abonar", "60")
         Assert.Equal({"40.00"}, Valores(Creditos, "Saldo"))
         Dim Diaria = Abre(Ventana.TerCliCPCDiaria)
+        Controles(Of DateTimePicker)(Diaria)(0).Value = Today.AddDays(clsAVI5.clsMantCXC.DiasDeCredito)
+        Clic(Diaria, "Mostrar")
         Assert.Equal({"40.00"}, Valores(Visor(Diaria), "Saldo"))
         Diaria.Close()
 
@@ -77,7 +99,10 @@ Public Class CuentasTests
         Assert.Equal("IMPORTE INVALIDO: El importe es mayor que el saldo del documento.", Captura(f, "Importe del abono", "Abonar", "1", "IMPORTE INVALIDO").Single)
         Assert.Equal({"1", "2"}, Valores(Abonos, "Numero de abono"))
         Assert.Equal({"EFECTIVO", "TRANSFERENCIA"}, Valores(Abonos, "Forma de pago"))
-        Assert.Empty(Visor(Abre(Ventana.TerCliCPCDiaria)).Rows)
+        Diaria = Abre(Ventana.TerCliCPCDiaria)
+        Controles(Of DateTimePicker)(Diaria)(0).Value = Today.AddDays(clsAVI5.clsMantCXC.DiasDeCredito)
+        Clic(Diaria, "Mostrar")
+        Assert.Empty(Visor(Diaria).Rows)
     End Sub
 
     <Fact>
