@@ -32,10 +32,7 @@ Public Class CajaTests
 
     ' El ticket que abrio el cobro: su titulo y sus renglones (descripcion e importe).
     Private Function Ticket() As (Titulo As String, Renglones As String())
-        Dim t = Application.OpenForms.Cast(Of Form).Last(Function(x) x.Text.StartsWith("Ticket 002-"))
-        Dim Visor = Controles(Of CrystalReportViewer)(t).Single
-        Ticket = (Visor.TitleLabel.Text, Visor.Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Descripcion").Value) & If(IsDBNull(r.Cells("Importe").Value), "", " " & Format(r.Cells("Importe").Value, "0.00"))).ToArray)
-        t.Close()
+        Return Impreso("Ticket 002-")
     End Function
 
     Private Function Existencias() As Decimal()

@@ -42,4 +42,15 @@ Module Ventas
         f.Close()
         Return CInt(clsAVI5.clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT MAX(Operacion) FROM AVI028VTA WHERE Almacen = @a AND Caja = @c", "@a", Almacen, "@c", Caja).Rows(0)(0))
     End Function
+
+    ''' <summary>
+    ''' La ventana de impreso mas reciente cuyo titulo empieza asi (ticket, cotizacion): el titulo
+    ''' de su reporte y sus renglones (descripcion e importe). La cierra.
+    ''' </summary>
+    Function Impreso(Inicio As String) As (Titulo As String, Renglones As String())
+        Dim t = Application.OpenForms.Cast(Of Form).Last(Function(x) x.Text.StartsWith(Inicio))
+        Dim Visor = Controles(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(t).Single
+        Impreso = (Visor.TitleLabel.Text, Visor.Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Descripcion").Value) & If(IsDBNull(r.Cells("Importe").Value), "", " " & Format(r.Cells("Importe").Value, "0.00"))).ToArray)
+        t.Close()
+    End Function
 End Module

@@ -1,8 +1,17 @@
 Namespace aviReimprimirTickets
 
-    ' Control del trabajo «Reimprimir ticket». Ningún issue lo llena todavía: solo declara lo que el programa usa.
+    ' Reimprimir ticket: la venta buscada (ucVentaHechaBase) muestra otra vez su ticket, del tamaño
+    ' que usa su almacen.
     Public Class ucReimprimirTicket
-        Inherits clsProcGenerales.ucBase
+        Inherits clsVentas.ucVentaHechaBase
 
+        Public Sub New()
+            MyBase.New("Reimprimir")
+        End Sub
+
+        Protected Overrides Sub Accion()
+            Ticket58 = CBool(Venta("Ticket5880"))
+            MuestraTicket()
+        End Sub
     End Class
 End Namespace

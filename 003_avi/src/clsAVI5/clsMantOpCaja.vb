@@ -90,20 +90,65 @@ Namespace clsAVI5
             Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0))
         End Function
 
-        ' Baja la existencia de los productos vendidos (Producto, Cantidad de cada renglon).
-        Public Shared Sub RebajaExistencias(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Almacen As Integer, ByVal Renglones As DataTable)
+        ' Mueve la existencia de los productos de los renglones (Producto, Cantidad): Signo -1 al
+        ' vender, 1 al cancelar la venta.
+        Public Shared Sub MueveExistencias(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Almacen As Integer, ByVal Renglones As DataTable, ByVal Signo As Integer)
             For Each r As DataRow In Renglones.Rows
-                clsAccesarBdD.Ejecuta(Servidor, BaseDeDatos, "UPDATE AVI015PRO SET [Existencia] = [Existencia] - @Cantidad WHERE [Almacen] = @Almacen AND [Producto] = @Producto", "@Cantidad", r("Cantidad"), "@Almacen", Almacen, "@Producto", r("Producto"))
+                clsAccesarBdD.Ejecuta(Servidor, BaseDeDatos, "UPDATE AVI015PRO SET [Existencia] = [Existencia] + @Cantidad WHERE [Almacen] = @Almacen AND [Producto] = @Producto", "@Cantidad", Signo * CDec(r("Cantidad")), "@Almacen", Almacen, "@Producto", r("Producto"))
             Next
         End Sub
 
-        ' Los renglones del ticket de la venta: encabezado del almacen y sus membretes, renglones,
-        ' impuestos por tasa, total, pago y leyendas.
+        ' La venta con sus renglones (Nothing si no existe), y la cotizacion con los suyos.
+        Public Shared Function Venta(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Almacen As Integer, ByVal Caja As Integer, ByVal Operacion As Integer, ByRef Renglones As DataTable) As DataRow
+            Return Documento(Servidor, BaseDeDatos, "AVI028VTA", "AVI029DVT", "v.[Caja] = @Caja AND v.[Operacion] = @Numero", {"@Almacen", Almacen, "@Caja", Caja, "@Numero", Operacion}, Renglones)
+        End Function
+
+        Public Shared Function Cotizacion(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Almacen As Integer, ByVal Numero As Integer, ByRef Renglones As DataTable) As DataRow
+            Return Documento(Servidor, BaseDeDatos, "AVI034COT", "AVI035DCO", "v.[Cotizacion] = @Numero", {"@Almacen", Almacen, "@Numero", Numero}, Renglones)
+        End Function
+
+        ' El encabezado (con el nombre, RFC y tamaño de ticket del almacen y el nombre del cliente) y
+        ' los renglones de una venta o cotizacion.
+        Private Shared Function Documento(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Tabla As String, ByVal TablaRenglones As String, ByVal Donde As String, ByVal Llave() As Object, ByRef Renglones As DataTable) As DataRow
+            Dim dt As DataTable = clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT v.*, a.[Nombre] AS [Almacen nombre], a.[RFC], a.[Ticket5880], c.[Nombre] AS [Cliente nombre] FROM " & Tabla & " v INNER JOIN AVI002ALM a ON a.[Almacen] = v.[Almacen] " &
+                "LEFT JOIN AVI017CLI c ON c.[Cliente] = v.[Cliente] WHERE v.[Almacen] = @Almacen AND " & Donde, Llave)
+            Renglones = clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT * FROM " & TablaRenglones & " v WHERE v.[Almacen] = @Almacen AND " & Donde & " ORDER BY v.[Renglon]", Llave)
+            Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0))
+        End Function
+
+        ' Cancela la venta: la marca cancelada, regresa la existencia de sus renglones y borra su credito.
+        Public Shared Sub CancelaVenta(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Almacen As Integer, ByVal Caja As Integer, ByVal Operacion As Integer, ByVal Renglones As DataTable, ByVal Usuario As String)
+            Dim Llave() As Object = {"@Almacen", Almacen, "@Caja", Caja, "@Operacion", Operacion, "@Usuario", Usuario, "@Ahora", Now}
+            clsAccesarBdD.Ejecuta(Servidor, BaseDeDatos, "UPDATE AVI028VTA SET [Cancelada] = 1, [Fecha de cancelacion] = @Ahora, [Usuario] = @Usuario, [Fecha de actualizacion] = @Ahora WHERE [Almacen] = @Almacen AND [Caja] = @Caja AND [Operacion] = @Operacion", Llave)
+            MueveExistencias(Servidor, BaseDeDatos, Almacen, Renglones, 1)
+            clsAccesarBdD.Ejecuta(Servidor, BaseDeDatos, "DELETE FROM AVI011CXC WHERE [Almacen] = @Almacen AND [Caja] = @Caja AND [Operacion] = @Operacion", Llave)
+        End Sub
+
+        ' Cuantos abonos tiene el credito de la venta.
+        Public Shared Function AbonosDeLaVenta(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Almacen As Integer, ByVal Caja As Integer, ByVal Operacion As Integer) As Integer
+            Return CInt(clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT COUNT(*) FROM AVI031ABO a INNER JOIN AVI011CXC c ON c.[Credito] = a.[Credito] WHERE c.[Almacen] = @Almacen AND c.[Caja] = @Caja AND c.[Operacion] = @Operacion",
+                                                "@Almacen", Almacen, "@Caja", Caja, "@Operacion", Operacion).Rows(0)(0))
+        End Function
+
+        ' Los renglones del ticket de la venta: los del impreso con su pago y, si se cancelo, la cancelacion.
         Public Shared Function Ticket(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Almacen As Integer, ByVal Caja As Integer, ByVal Operacion As Integer) As DataTable
-            Dim Llave() As Object = {"@Almacen", Almacen, "@Caja", Caja, "@Operacion", Operacion}
-            Dim Venta As DataRow = clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT v.*, a.[Nombre] AS [Almacen nombre], a.[RFC], c.[Nombre] AS [Cliente nombre] FROM AVI028VTA v INNER JOIN AVI002ALM a ON a.[Almacen] = v.[Almacen] " &
-                "LEFT JOIN AVI017CLI c ON c.[Cliente] = v.[Cliente] WHERE v.[Almacen] = @Almacen AND v.[Caja] = @Caja AND v.[Operacion] = @Operacion", Llave).Rows(0)
-            Dim Renglones As DataTable = clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT * FROM AVI029DVT WHERE [Almacen] = @Almacen AND [Caja] = @Caja AND [Operacion] = @Operacion ORDER BY [Renglon]", Llave)
+            Dim Renglones As DataTable = Nothing
+            Dim v As DataRow = Venta(Servidor, BaseDeDatos, Almacen, Caja, Operacion, Renglones)
+            Dim Pie As New List(Of Object) From {v("Forma de pago").ToString.Trim, v("Importe recibido"), "CAMBIO", v("Cambio")}
+            If CBool(v("Cancelada")) Then Pie.AddRange({"VENTA CANCELADA " & Format(CDate(v("Fecha de cancelacion")), "dd/MM/yyyy HH:mm"), Nothing})
+            Return Impreso(Servidor, BaseDeDatos, v, Renglones, "CAJA " & Format(Caja, "000") & "  OPERACION " & Operacion, Pie.ToArray)
+        End Function
+
+        ' Los renglones de la cotizacion impresa (hoja o ticket), con su vigencia.
+        Public Shared Function ImpresoDeCotizacion(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Almacen As Integer, ByVal Numero As Integer) As DataTable
+            Dim Renglones As DataTable = Nothing
+            Dim c As DataRow = Cotizacion(Servidor, BaseDeDatos, Almacen, Numero, Renglones)
+            Return Impreso(Servidor, BaseDeDatos, c, Renglones, "COTIZACION " & Numero, "VIGENCIA " & Format(CDate(c("Vigencia")), "dd/MM/yyyy"), Nothing)
+        End Function
+
+        ' Un documento impreso: encabezado del almacen y sus membretes, Titulo con la fecha, cliente,
+        ' renglones, impuestos por tasa, total, el Pie (texto, importe, ...) y las leyendas.
+        Private Shared Function Impreso(ByVal Servidor As String, ByVal BaseDeDatos As String, ByVal Encabezado As DataRow, ByVal Renglones As DataTable, ByVal Titulo As String, ByVal ParamArray Pie() As Object) As DataTable
             Dim dt As New DataTable("Ticket")
             dt.Columns.Add("Descripcion", GetType(String))
             For Each Columna As String In {"Cantidad", "Precio", "Importe"}
@@ -114,21 +159,22 @@ Namespace clsAVI5
                                  dt.Rows.Add(r(0).ToString.Trim)
                              Next
                          End Sub
-            dt.Rows.Add(Venta("Almacen nombre").ToString.Trim)
-            dt.Rows.Add("R.F.C. " & Venta("RFC").ToString.Trim)
+            dt.Rows.Add(Encabezado("Almacen nombre").ToString.Trim)
+            dt.Rows.Add("R.F.C. " & Encabezado("RFC").ToString.Trim)
             Textos("SELECT [Descripcion] FROM AVI020MEM ORDER BY [Membrete]")
-            dt.Rows.Add("CAJA " & Format(Caja, "000") & "  OPERACION " & Operacion & "  " & Format(CDate(Venta("Fecha")), "dd/MM/yyyy HH:mm"))
-            dt.Rows.Add("CLIENTE " & Venta("Cliente").ToString & " " & Venta("Cliente nombre").ToString.Trim)
+            dt.Rows.Add(Titulo & "  " & Format(CDate(Encabezado("Fecha")), "dd/MM/yyyy HH:mm"))
+            dt.Rows.Add("CLIENTE " & Encabezado("Cliente").ToString & " " & Encabezado("Cliente nombre").ToString.Trim)
             For Each r As DataRow In Renglones.Rows
                 dt.Rows.Add(r("Descripcion").ToString.Trim, r("Cantidad"), r("Precio"), r("Importe"))
             Next
-            dt.Rows.Add("SUBTOTAL", Nothing, Nothing, Venta("Subtotal"))
+            dt.Rows.Add("SUBTOTAL", Nothing, Nothing, Encabezado("Subtotal"))
             For Each Tasa In From r As DataRow In Renglones.Rows Where CDec(r("Tasa")) <> 0 Group By t = CDec(r("Tasa")) Into Grupo = Group Order By t
                 dt.Rows.Add("IMPUESTO " & Format(Tasa.t * 100, "0.##") & "%", Nothing, Nothing, Tasa.Grupo.Sum(Function(r) CDec(r("Impuesto"))))
             Next
-            dt.Rows.Add("TOTAL", Nothing, Nothing, Venta("Total"))
-            dt.Rows.Add(Venta("Forma de pago").ToString.Trim, Nothing, Nothing, Venta("Importe recibido"))
-            dt.Rows.Add("CAMBIO", Nothing, Nothing, Venta("Cambio"))
+            dt.Rows.Add("TOTAL", Nothing, Nothing, Encabezado("Total"))
+            For i As Integer = 0 To Pie.Length - 2 Step 2
+                dt.Rows.Add(Pie(i), Nothing, Nothing, Pie(i + 1))
+            Next
             Textos("SELECT [Descripcion] FROM AVI021LEY ORDER BY [Leyenda]")
             Return dt
         End Function

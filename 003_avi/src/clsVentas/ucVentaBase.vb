@@ -148,6 +148,18 @@ Namespace clsVentas
             txtTotal.Text = Format(Total, "#,##0.00")
         End Sub
 
+        ' Toma el cliente, la lista de precios y los renglones, a sus precios, de un documento grabado.
+        Protected Sub CargaDocumento(ByVal Documento As DataRow, ByVal Lineas As DataTable)
+            txtCliente.Text = CStr(Documento("Cliente"))
+            CargaCliente(False)
+            ListaDePrecios = CInt(Documento("Lista de precios"))
+            txtLista.Text = CStr(ListaDePrecios)
+            For Each r As DataRow In Lineas.Rows
+                Renglones.Rows.Add(Renglones.Columns.Cast(Of DataColumn).Select(Function(c) r(c.ColumnName)).ToArray)
+            Next
+            Totales()
+        End Sub
+
         ' True si hay renglones; si no, lo avisa.
         Protected Function HayRenglones() As Boolean
             If Renglones.Rows.Count = 0 Then MsgBox("Agregue al menos un producto.", MsgBoxStyle.Exclamation, "SIN PRODUCTOS")
