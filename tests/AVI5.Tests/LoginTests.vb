@@ -90,7 +90,7 @@ Public Class LoginTests
         With Registry.LocalMachine.CreateSubKey("Software\BELTAVEL")
             .SetValue("SVR", "127.0.0.1") : .SetValue("INS", "") : .SetValue("PTO", Puerto) : .SetValue("BDD", BaseDeDatos)
         End With
-        DeleteSetting("AVI5", "CNFG")
+        SaveSetting("AVI5", "CNFG", "NDA", "") : DeleteSetting("AVI5", "CNFG")
         Dim Vistas = Responder(Paso("Configurar Entorno", Sub(d)
                                                                Dim Almacenes = Controles(Of ComboBox)(d)(0)
                                                                Almacenes.SelectedIndex = Almacenes.Items.IndexOf("Tienda Centro")

@@ -91,7 +91,7 @@ Public Class MantenimientoTests
         With Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\BELTAVEL")
             .SetValue("SVR", "127.0.0.1") : .SetValue("INS", "") : .SetValue("PTO", Puerto) : .SetValue("BDD", BaseDeDatos)
         End With
-        DeleteSetting("AVI5", "CNFG")
+        SaveSetting("AVI5", "CNFG", "NDA", "") : DeleteSetting("AVI5", "CNFG")
         Responder(Paso("Configurar Entorno", Sub(d)
                                                  Dim Almacenes = Controles(Of ComboBox)(d)(0)
                                                  Almacenes.SelectedIndex = Almacenes.Items.IndexOf("SUCURSAL NORTE")
