@@ -75,7 +75,6 @@ Partial Class frmNotaDeVenta
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(627, 552)
-        Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.CrystalReportViewer1)
         Me.Controls.Add(Me.btnDomicilioDeEntrega)
         Me.Name = "frmNotaDeVenta"

@@ -54,6 +54,7 @@ Public Class frmNotaDeVenta
             .tbReferencia.Text = ""
             .tbRecibe.Text = ""
             .tbObservaciones.Text = ""
+            .Servidor = pSVR : .BaseDeDatos = pBDD : .Almacen = pALM : .Caja = pCJA : .Operacion = pOPE
         End With
 
         ' If no row comes back, the dialog opens with every field blank, as cleared above.
@@ -72,6 +73,7 @@ Public Class frmNotaDeVenta
             End With
         End If
         fDomi.ShowDialog(Me)
+        Enabled = True ' Con Mono, un dialogo que termina con Hide deja deshabilitada a su dueña.
         fDomi.Dispose()
         ' The note is built again and shown once the address dialog has been closed.
         Call GenerarReporteNotaDeVenta()
@@ -113,7 +115,7 @@ Public Class frmNotaDeVenta
         CrystalReportViewer1.Show()
         CrystalReportViewer1.Visible = True
         ' Showing the form modally is the last step, so this call blocks until staff close it.
-        ShowDialog()
+        If Not Visible Then ShowDialog()
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click

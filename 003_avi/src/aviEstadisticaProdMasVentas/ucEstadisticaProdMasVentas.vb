@@ -1,8 +1,12 @@
 Namespace aviEstadisticaProdMasVentas
 
-    ' Control del trabajo «Estadistica de mayor movimiento». Ningún issue lo llena todavía: solo declara lo que el programa usa.
+    ' Productos de mayor movimiento: la estadistica de ventas del periodo sin meses, de mayor a
+    ' menor cantidad vendida.
     Public Class ucEstadisticaProdMasVentas
-        Inherits clsProcGenerales.ucBase
+        Inherits aviEstadisticaVtasPorFecha.ucEstadisticaVtasPorFecha
 
+        Public Sub New()
+            PorMes = False
+        End Sub
     End Class
 End Namespace
