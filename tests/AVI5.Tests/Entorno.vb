@@ -24,6 +24,12 @@ Module Entorno
         Global.AVI5.My.MyProject.Forms.mdiAVI5 = Nothing
     End Sub
 
+    ''' <summary>Sin saldos por cobrar ni por pagar: Main2 no abre entonces su resumen de saldos.</summary>
+    Sub SinSaldos()
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI011CXC")
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI010CXP")
+    End Sub
+
     ''' <summary>Un almacen con todos sus datos.</summary>
     Sub CreaAlmacen(Almacen As Integer, Nombre As String)
         Ejecuta(BaseDeDatos, "DELETE FROM AVI002ALM WHERE Almacen = @a", "@a", Almacen)

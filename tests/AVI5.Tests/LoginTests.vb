@@ -11,6 +11,7 @@ Public Class LoginTests
 
     Public Sub New()
         DetrasDeLaLicencia()
+        SinSaldos()
         CreaAlmacen(71, "Tienda Centro")
         SaveSetting("AVI5", "CNFG", "NDA", "71")
         SaveSetting("AVI5", "CNFG", "NDC", "1")

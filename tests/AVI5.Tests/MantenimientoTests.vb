@@ -12,6 +12,7 @@ Public Class MantenimientoTests
 
     Public Sub New()
         DetrasDeLaLicencia()
+        SinSaldos()
         gUsuario = "admin"
         gNombre = "Administrador"
         Almacen = 71
