@@ -39,6 +39,7 @@ CREATE TABLE AVI002ALM (
     [IVA En todos los productos] bit NOT NULL DEFAULT 0,
     [VersionFactura] varchar(5) NOT NULL DEFAULT '4.0',
     [Password del certificado] varchar(100) NULL,
+    [CodigoPostal] varchar(5) NULL,
     [Usuario] varchar(50) NULL,
     [Fecha de actualizacion] datetime NULL);
 

@@ -464,6 +464,38 @@ Partial Public Class mdiAVI5
             .Actualizar = True
         End With
     End Sub
+    ' ======================================================================
+    '	Crea el archivo pfx del almacen con su certificado y su llave privada del SAT (CSD)
+    ' ======================================================================
+    Private Sub CrearArchivoPFX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CrearArchivoPFX.Click
+        Dim pArchivoCER As String = ""
+        Dim pArchivoKEY As String = ""
+        Dim pPassword As String = ""
+        Dim pDialogo As New OpenFileDialog
+
+        pDialogo.Filter = "Certificado (*.cer)|*.cer"
+        pDialogo.Title = "Seleccionar certificado (.cer)"
+        pDialogo.ShowDialog()
+        pArchivoCER = pDialogo.FileName
+        pDialogo.FileName = ""
+        pDialogo.Filter = "Llave privada (*.key)|*.key"
+        pDialogo.Title = "Seleccionar llave privada (.key)"
+        pDialogo.ShowDialog()
+        pArchivoKEY = pDialogo.FileName
+        If pArchivoCER = "" Or pArchivoKEY = "" Then
+            MsgBox("No ha especificado el certificado y la llave privada.", MsgBoxStyle.Exclamation, "ARCHIVO PFX")
+            Exit Sub
+        End If
+        pPassword = InputBox("Especifica la contraseña de la llave privada.", "CONTRASEÑA", "")
+        ' ================================================================
+        '	Se escribe junto al programa y el almacen guarda su noCertificado y la contraseña
+        ' ================================================================
+        Try
+            MsgBox("Se creó el archivo " & clsAVI5.clsCFDI.CreaPFX(Server, BaseDeDatos, Almacen, pArchivoCER, pArchivoKEY, pPassword), MsgBoxStyle.Information, "ARCHIVO PFX")
+        Catch ex As Exception
+            MsgBox("No se creó el archivo pfx. " & ex.Message, MsgBoxStyle.Exclamation, "ARCHIVO PFX")
+        End Try
+    End Sub
     ' Ejecuta el formulario de Pagos Diarios por proveedor
     Public Sub TerProCPPDiaria_Click( _
       ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TerProCPPDiaria.Click

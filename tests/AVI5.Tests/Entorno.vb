@@ -21,6 +21,18 @@ Module Entorno
         Global.AVI5.My.MyProject.Forms.mdiAVI5 = Nothing
     End Sub
 
+    ''' <summary>
+    ''' La URL del sustituto del PAC que arranca tests/run (puerto AVI5_PAC_PUERTO) en la opcion
+    ''' ServicioDeTimbrado de la configuracion en curso, la del ejecutor de pruebas, de donde la lee el programa.
+    ''' </summary>
+    Sub ConServicioDeTimbrado()
+        Dim Config = Configuration.ConfigurationManager.OpenExeConfiguration(Configuration.ConfigurationUserLevel.None)
+        Config.AppSettings.Settings.Remove("ServicioDeTimbrado")
+        Config.AppSettings.Settings.Add("ServicioDeTimbrado", "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("AVI5_PAC_PUERTO"), "14331") & "/")
+        Config.Save()
+        Configuration.ConfigurationManager.RefreshSection("appSettings")
+    End Sub
+
     ''' <summary>Un almacen con todos sus datos.</summary>
     Sub CreaAlmacen(Almacen As Integer, Nombre As String)
         Ejecuta(BaseDeDatos, "DELETE FROM AVI002ALM WHERE Almacen = @a", "@a", Almacen)

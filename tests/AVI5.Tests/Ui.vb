@@ -33,6 +33,14 @@ Module Ui
         Return New KeyValuePair(Of String, Action(Of Form))(Titulo, If(Accion, Sub(f) Clic(f, "OK")))
     End Function
 
+    ''' <summary>Contesta un dialogo de archivo de Mono: escribe la ruta y da Open (o Save).</summary>
+    Function EligeArchivo(Ruta As String) As Action(Of Form)
+        Return Sub(d)
+                   Controles(Of ComboBox)(d).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Ruta
+                   If Not Clic(d, "Open") Then Clic(d, "Save")
+               End Sub
+    End Function
+
     ''' <summary>Texto de un mensaje de MsgBox de Mono (lo guarda en un campo privado).</summary>
     Function TextoDeMensaje(f As Form) As String
         Dim Campo As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)

@@ -40,5 +40,10 @@ Namespace clsProcGenerales
             Next
             Return Tabla
         End Function
+
+        ' Cuadricula de solo lectura que elige un renglon completo a la vez.
+        Public Shared Function Cuadricula() As DataGridView
+            Return New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .MultiSelect = False}
+        End Function
     End Class
 End Namespace

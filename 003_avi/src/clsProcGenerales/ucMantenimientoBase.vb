@@ -6,8 +6,7 @@ Namespace clsProcGenerales
     Public Class ucMantenimientoBase
         Inherits ucEditorBase
 
-        Protected WithEvents dgvRegistros As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
-            .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .MultiSelect = False}
+        Protected WithEvents dgvRegistros As DataGridView = clsProcGenerales.Cuadricula()
         Private WithEvents btnBorrar As New Button With {.Text = "Borrar"}
 
         Public Sub New(ByVal Tabla As String, ByVal Llave As String, ByVal ParamArray Campos() As String)
