@@ -30,7 +30,6 @@ Module Entorno
         Config.AppSettings.Settings.Remove("ServicioDeTimbrado")
         Config.AppSettings.Settings.Add("ServicioDeTimbrado", "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("AVI5_PAC_PUERTO"), "14331") & "/")
         Config.Save()
-        Configuration.ConfigurationManager.RefreshSection("appSettings")
     End Sub
 
     ''' <summary>Un almacen con todos sus datos.</summary>

@@ -160,10 +160,12 @@ Namespace clsAVI5
         End Function
 
         ' Llama al servicio de timbrado; su negativa llega como excepcion con el mensaje del servicio.
+        ' La opcion se lee del archivo en cada llamada, asi un cambio vale sin reiniciar el programa.
         Friend Shared Function Servicio(ByVal Operacion As String, ByVal Contenido As String) As String
+            Dim URL = System.Configuration.ConfigurationManager.OpenExeConfiguration(System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("ServicioDeTimbrado").Value
             Using Cliente As New WebClient With {.Encoding = Text.Encoding.UTF8}
                 Try
-                    Return Cliente.UploadString(System.Configuration.ConfigurationManager.AppSettings("ServicioDeTimbrado") & Operacion, Contenido)
+                    Return Cliente.UploadString(URL & Operacion, Contenido)
                 Catch ex As WebException When ex.Response IsNot Nothing
                     Throw New ApplicationException(New IO.StreamReader(ex.Response.GetResponseStream()).ReadToEnd())
                 End Try
