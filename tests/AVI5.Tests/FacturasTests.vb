@@ -48,7 +48,21 @@ Public Class FacturasTests
         Next
         Ejecuta(BaseDeDatos, "DELETE FROM AVI017CLI")
         Ejecuta(BaseDeDatos, "INSERT INTO AVI017CLI (Cliente, Nombre, RFC, CodigoPostal, ClaveRegimenFiscal, UsoCFDI) VALUES (1, 'PUBLICO EN GENERAL', NULL, NULL, NULL, NULL), (2, 'CLIENTE UNO', 'XIA190128J61', '26015', '601', 'G03')")
-        Ejecuta(BaseDeDatos, "INSERT INTO AVI015PRO (Almacen, Producto, Descripcion, ClaveProdServ, ClaveUnidad) VALUES (@a, 1, 'TORNILLO', '31161500', 'H87'), (@a, 2, 'LIBRO', '55101500', 'H87')", "@a", Numero)
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI015PRO (Almacen, Producto, Descripcion, ClaveProdServ, ClaveUnidad, Impuesto) VALUES (@a, 1, 'TORNILLO', '31161500', 'H87', 1), (@a, 2, 'LIBRO', '55101500', 'H87', 2)", "@a", Numero)
+    End Sub
+
+    ' La caja 1 abierta hoy con su cajero, el IVA y los precios de la lista 1, y el cliente 2 con
+    ' credito: para vender por la caja.
+    Private Sub CajaAbierta()
+        Caja = 1 : ClienteGenerico = 1 : gUsuario = "cajero" : gPassword = "c"
+        CreaUsuario("cajero", "c", 5)
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI027APE WHERE Almacen = @a", "@a", Almacen)
+        AbreCajaHoy(0)
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI025IMP")
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI025IMP (Impuesto, Descripcion, Tasa) VALUES (1, 'IVA', 0.16), (2, 'EXENTO', 0)")
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI042PLP WHERE Almacen = @a", "@a", Almacen)
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI042PLP (Almacen, Producto, [Lista de precios], Precio) VALUES (@a, 1, 1, 10.5), (@a, 2, 1, 100)", "@a", Almacen)
+        Ejecuta(BaseDeDatos, "UPDATE AVI017CLI SET [Limite de credito] = 1000 WHERE Cliente = 2")
     End Sub
 
     ' Una venta con sus renglones {producto, cantidad, precio sin impuesto, tasa}.
@@ -114,8 +128,9 @@ Public Class FacturasTests
     <Fact>
     Public Sub UnaVentaSeFacturaSelladaYTimbradaNoSeOfreceOtraVezYSeReimprime()
         Tienda(82)
-        Venta(1, 1, Today, "EFECTIVO", {1D, 3D, 10.5D, 0.16D}, {2D, 1D, 100D, 0D})
-        Venta(1, 2, Today, "CREDITO", {1D, 2D, 50D, 0.16D})
+        CajaAbierta()
+        Vende(2, "EFECTIVO", 1, 3, 2, 1)
+        Vende(2, "CREDITO", 1, 2)
         Dim f = Abre(Ventana.VtasFacFacturar)
         Dim Ventas = Controles(Of DataGridView)(f)(0), Clientes = Controles(Of ComboBox)(f)(0)
         Dim Factura = Sub(Cliente As Integer)
