@@ -49,15 +49,29 @@ Public Class VentasTests
 
     <Fact>
     Public Sub VentasDiariasListaLasDelDiaPorCajaConLasCanceladasMarcadas()
-        Venta(75, 2, 1, Dia.AddHours(9), "EFECTIVO", False, 1, 2, 10)
-        Venta(75, 1, 2, Dia.AddHours(11), "CREDITO", True, 1, 1, 50)
-        Venta(75, 1, 1, Dia.AddHours(10), "EFECTIVO", False, 2, 1, 100)
-        Venta(75, 1, 3, Dia.AddDays(1), "EFECTIVO", False, 2, 1, 100)
-        Venta(76, 1, 1, Dia, "EFECTIVO", False, 2, 1, 100)
+        ' Hoy por la caja, al cliente 9 con IVA: dos ventas en la caja 1 (la segunda se cancela) y una en la 2.
+        ClienteGenerico = 9 : IVAEnTodosLosProductos = True : gUsuario = "cajero" : gPassword = "c"
+        CreaUsuario("cajero", "c", 5)
+        For Each Tabla In {"AVI027APE", "AVI015PRO", "AVI042PLP"}
+            Ejecuta(BaseDeDatos, "DELETE FROM " & Tabla & " WHERE [Almacen] = 75")
+        Next
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI015PRO ([Almacen], [Producto], [Descripcion]) VALUES (75, 1, 'UNO'), (75, 2, 'DOS'), (75, 3, 'TRES')")
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI042PLP ([Almacen], [Producto], [Lista de precios], [Precio]) VALUES (75, 1, 1, 50), (75, 2, 1, 100), (75, 3, 1, 10)")
+        For Each c In {2, 1}
+            Caja = c
+            AbreCajaHoy(0)
+        Next
+        For Each v In {(1, 2, 1), (1, 1, 1), (2, 3, 2)}
+            Caja = v.Item1
+            Vende(9, "EFECTIVO", v.Item2, v.Item3)
+        Next
+        Ejecuta(BaseDeDatos, "UPDATE AVI028VTA SET [Cancelada] = 1 WHERE [Almacen] = 75 AND [Caja] = 1 AND [Operacion] = 2")
+        Venta(75, 1, 3, Today.AddDays(1), "EFECTIVO", False, 2, 1, 100)
+        Venta(76, 1, 1, Today, "EFECTIVO", False, 2, 1, 100)
         Dim f = Abre(Ventana.VtasRepVDiarias)
-        Controles(Of DateTimePicker)(f)(0).Value = Dia
+        Controles(Of DateTimePicker)(f)(0).Value = Today
         Clic(f, "Mostrar")
-        Assert.Equal({"1 1 JUAN PEREZ EFECTIVO 116.00", "1 2 JUAN PEREZ CREDITO 58.00 CANCELADA", "2 1 JUAN PEREZ EFECTIVO 23.20"}, Reporte(f, "Caja", "Operacion", "Nombre", "Forma de pago", "Total", "Estado"))
+        Assert.Equal({"1 1 JUAN PEREZ EFECTIVO 116.00", "1 2 JUAN PEREZ EFECTIVO 58.00 CANCELADA", "2 1 JUAN PEREZ EFECTIVO 23.20"}, Reporte(f, "Caja", "Operacion", "Nombre", "Forma de pago", "Total", "Estado"))
         Assert.Equal("Ventas diarias", Controles(Of CrystalReportViewer)(f).Single.TitleLabel.Text)
         f.Close()
     End Sub
