@@ -47,17 +47,21 @@ Public Class ArranqueTests
         Return f
     End Function
 
+    ' Llena el numero de producto, el servidor y la base de datos y acepta.
+    Private Function ConTodoLleno() As KeyValuePair(Of String, Action(Of Form))
+        Return Paso("Configurar Acceso", Sub(d)
+                                             Dim Cajas = Controles(Of TextBox)(d)
+                                             Cajas(0).Text = "12345-67890-12345-67890"
+                                             Cajas(1).Text = "127.0.0.1"
+                                             Cajas(4).Text = "AVI5"
+                                             Clic(d, "Aceptar")
+                                         End Sub)
+    End Function
+
     <Fact>
     Public Sub ConfAccesoConTodoLlenoRecibeElRechazoDeLaLicencia()
         Dim f = AbreConfAcceso()
-        Dim Vistas = Responder(Paso("Configurar Acceso", Sub(d)
-                                                              Dim Cajas = Controles(Of TextBox)(d)
-                                                              Cajas(0).Text = "12345-67890-12345-67890"
-                                                              Cajas(1).Text = "127.0.0.1"
-                                                              Cajas(4).Text = "AVI5"
-                                                              Clic(d, "Aceptar")
-                                                          End Sub),
-                               Paso("LICENCIA NO VALIDADA"))
+        Dim Vistas = Responder(ConTodoLleno(), Paso("LICENCIA NO VALIDADA"))
         f.ShowDialog()
         Assert.Equal({"Configurar Acceso", "LICENCIA NO VALIDADA: El servidor de licencias no validó el número de producto."}, Vistas)
         Assert.Equal("", f.UcConfiguraAcceso1.pLicenciaOK)
@@ -85,14 +89,7 @@ Public Class ArranqueTests
     Public Sub ConfigurarAccesoDesdeLaCintaAbreElDialogoYLaVentanaSigueEnUso()
         DetrasDeLaLicencia()
         Dim Ventana = Global.AVI5.My.MyProject.Forms.mdiAVI5
-        Dim Vistas = Responder(Paso("Configurar Acceso", Sub(d)
-                                                              Dim Cajas = Controles(Of TextBox)(d)
-                                                              Cajas(0).Text = "12345-67890-12345-67890"
-                                                              Cajas(1).Text = "127.0.0.1"
-                                                              Cajas(4).Text = "AVI5"
-                                                              Clic(d, "Aceptar")
-                                                          End Sub),
-                               Paso("LICENCIA NO VALIDADA"))
+        Dim Vistas = Responder(ConTodoLleno(), Paso("LICENCIA NO VALIDADA"))
         Abre(Ventana.HerConCAcceso)
         Assert.Equal(2, Vistas.Count)
         Assert.True(Ventana.Enabled)
