@@ -465,6 +465,56 @@ Partial Public Class mdiAVI5
         End With
     End Sub
     ' ======================================================================
+    '	Descarga a una carpeta los archivos de la factura de una venta (PUE y PPD)
+    ' ======================================================================
+    Private Sub DescargarFacturasPUEyPPD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DescargarFacturasPUEyPPD.Click
+        Dim Valores() As Long = PideValores({"Especifica el numero de ALMACEN.", "ALMACEN", "No ha especificado un Almacen valido."}, {"Especifica el numero de CAJA.", "CAJA", "No ha especificado un numero de CAJA valido."},
+                                            {"Especifica el numero de OPERACION.", "OPERACION", "No ha especificado un numero de OPERACION valido."})
+        If Valores Is Nothing Then Exit Sub
+        Call GuardaArchivos(New clsLevantaPDFXML.clsLevantaPDFyXML With {.BaseDeDatos = BaseDeDatos, .Servidor = Server, .Almacen = Valores(0), .Caja = Valores(1), .Operacion = Valores(2)}, "No hay archivos de la factura de esa venta.")
+    End Sub
+    ' ======================================================================
+    '	Descarga a una carpeta los archivos del complemento de pago de un abono (P)
+    ' ======================================================================
+    Private Sub DescargarFacturasP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DescargarFacturasP.Click
+        Dim Valores() As Long = PideValores({"Especifica el numero de credito.", "CREDITO", "No ha especificado un credito valido."}, {"Especifica el NUMERO DE ABONO.", "NUMERO DE ABONO", "No ha especificado un NUMERO DE ABONO valido."})
+        If Valores Is Nothing Then Exit Sub
+        Call GuardaArchivos(New clsLevantaPDFXML.clsLevantaPDFyXMLPPD With {.BaseDeDatos = BaseDeDatos, .Servidor = Server, .Credito = Valores(0), .NumeroDeAbono = Valores(1)}, "No hay archivos del complemento de pago de ese abono.")
+    End Sub
+    ' Pide cada valor {texto, titulo, mensaje} con InputBox como las subidas; uno que no es un numero
+    ' distinto de 0 se rechaza con su mensaje y regresa Nothing.
+    Private Function PideValores(ByVal ParamArray Preguntas()() As String) As Long()
+        Dim Valores As New List(Of Long)
+        For Each Pregunta In Preguntas
+            Dim Valor As Long = 0
+            Try
+                Valor = InputBox(Pregunta(0), Pregunta(1), "0")
+            Catch ex As Exception
+
+            End Try
+            If Valor = 0 Then
+                MsgBox(Pregunta(2), MsgBoxStyle.Exclamation, "ACCESO DENEGADO")
+                Return Nothing
+            End If
+            Valores.Add(Valor)
+        Next
+        Return Valores.ToArray
+    End Function
+    ' Escribe los archivos guardados en la carpeta que se elija, cada uno con su nombre.
+    Private Sub GuardaArchivos(ByVal Factura As clsLevantaPDFXML.clsArchivosBase, ByVal SinArchivos As String)
+        Dim Archivos As DataTable = Factura.Archivos
+        If Archivos.Rows.Count = 0 Then
+            MsgBox(SinArchivos, MsgBoxStyle.Exclamation, "SIN ARCHIVOS")
+            Exit Sub
+        End If
+        Using pDialogo As New FolderBrowserDialog With {.Description = "Seleccionar carpeta para los archivos"}
+            If pDialogo.ShowDialog() <> DialogResult.OK Then Exit Sub
+            For Each Archivo As DataRow In Archivos.Rows
+                IO.File.WriteAllBytes(IO.Path.Combine(pDialogo.SelectedPath, Archivo("Nombre").ToString.Trim), Archivo("Archivo"))
+            Next
+        End Using
+    End Sub
+    ' ======================================================================
     '	Crea el archivo pfx del almacen con su certificado y su llave privada del SAT (CSD)
     ' ======================================================================
     Private Sub CrearArchivoPFX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CrearArchivoPFX.Click

@@ -41,6 +41,23 @@ Module Ui
                End Sub
     End Function
 
+    ''' <summary>Contesta el dialogo de carpeta de Mono: le da la carpeta (su arbol la guarda en un campo privado) y OK.</summary>
+    Function EligeCarpeta(Ruta As String) As Action(Of Form)
+        Return Sub(d)
+                   Dim Arbol = Controles(Of TreeView)(d)(0)
+                   CType(Arbol.GetType().GetField("parentDialog", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Arbol), FolderBrowserDialog).SelectedPath = Ruta
+                   Clic(d, "OK")
+               End Sub
+    End Function
+
+    ''' <summary>Paso para el InputBox de ese titulo: escribe el valor y da OK.</summary>
+    Function Escribe(Titulo As String, Valor As String) As KeyValuePair(Of String, Action(Of Form))
+        Return Paso(Titulo, Sub(d)
+                                Controles(Of TextBox)(d)(0).Text = Valor
+                                Clic(d, "OK")
+                            End Sub)
+    End Function
+
     ''' <summary>Texto de un mensaje de MsgBox de Mono (lo guarda en un campo privado).</summary>
     Function TextoDeMensaje(f As Form) As String
         Dim Campo As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)

@@ -76,19 +76,11 @@ Namespace clsAVI5
         Public Sub Timbra(ByVal Version As String, ByVal Usuario As String, ByVal Ventas As IEnumerable(Of DataRow))
             If Version <> "4.0" Then Throw New ApplicationException("Solo se emiten comprobantes de la versión 4.0 (el almacén indica " & Version & ").")
             If Receptor.Any(Function(Dato) String.IsNullOrWhiteSpace(Dato)) Then Throw New ApplicationException("Al receptor le falta su RFC, nombre, código postal, régimen fiscal o uso del CFDI.")
-            Dim Archivo = ArchivoPFX(Tienda("noCertificado"))
-            If Not IO.File.Exists(Archivo) Then Throw New ApplicationException("No existe el archivo pfx del almacén (" & Archivo & "); créelo en Herramientas, Crear archivo pfx.")
-            Dim pfx As Pkcs12Store
-            Using Entrada = IO.File.OpenRead(Archivo)
-                pfx = New Pkcs12Store(Entrada, Tienda("Password del certificado").ToString.ToCharArray)
-            End Using
-            Dim Nombre = pfx.Aliases.Cast(Of String).First(AddressOf pfx.IsKeyEntry)
-
             Serie = Tienda("Prefijo").ToString.Trim
             Folio = clsAccesarBdD.SiguienteClave(Servidor, BaseDeDatos, "AVI036FAC", "Folio", "Almacen", Almacen)
             Dim Doc As New XmlDocument
             Dim C = Nodo(Doc, "Comprobante", "Version", Version, "Serie", Serie, "Folio", Folio, "Fecha", Now.ToString("s"), "Sello", "", "FormaPago", FormaPago, "NoCertificado", Tienda("noCertificado"),
-                         "Certificado", Convert.ToBase64String(pfx.GetCertificate(Nombre).Certificate.GetEncoded()), "SubTotal", "", "Moneda", "MXN", "Total", "",
+                         "Certificado", "", "SubTotal", "", "Moneda", "MXN", "Total", "",
                          "TipoDeComprobante", TipoDeComprobante, "Exportacion", "01", "MetodoPago", MetodoPago, "LugarExpedicion", Tienda("CodigoPostal"))
             If InformacionGlobal IsNot Nothing Then Nodo(C, "InformacionGlobal", "Periodicidad", InformacionGlobal(0), "Meses", InformacionGlobal(1), "Año", InformacionGlobal(2))
             If UUIDRelacionado IsNot Nothing Then Nodo(Nodo(C, "CfdiRelacionados", "TipoRelacion", "01"), "CfdiRelacionado", "UUID", UUIDRelacionado)
@@ -124,12 +116,7 @@ Namespace clsAVI5
             C.SetAttribute("SubTotal", Importe(SubTotal))
             C.SetAttribute("Total", Importe(SubTotal + Trasladado))
 
-            ' Sello: SHA-256 con RSA sobre la cadena original, con la llave del pfx.
-            Dim Firma = SignerUtilities.GetSigner("SHA256WITHRSA")
-            Firma.Init(True, pfx.GetKey(Nombre).Key)
-            Dim Cadena = Text.Encoding.UTF8.GetBytes(CadenaOriginal(C))
-            Firma.BlockUpdate(Cadena, 0, Cadena.Length)
-            C.SetAttribute("Sello", Convert.ToBase64String(Firma.GenerateSignature()))
+            Sella(C)
             XML = Servicio("timbrar", Doc.OuterXml)
             Dim Timbrado As New XmlDocument
             Timbrado.LoadXml(XML)
@@ -143,6 +130,24 @@ Namespace clsAVI5
                 clsAccesarBdD.Ejecuta(Servidor, BaseDeDatos, "UPDATE AVI028VTA SET [Serie] = @s, [Folio] = @f, [UUID] = @u, [Factura global] = @g, [Usuario] = @us, [Fecha de actualizacion] = @fa WHERE [Almacen] = @a AND [Caja] = @c AND [Operacion] = @o",
                                       Datos.Concat({"@c", Venta("Caja"), "@o", Venta("Operacion")}).ToArray)
             Next
+        End Sub
+
+        ' Sella el elemento (el comprobante o la solicitud de cancelacion) con el pfx del almacen: su
+        ' Certificado y su Sello, SHA-256 con RSA sobre su cadena original.
+        Private Sub Sella(ByVal Elemento As XmlElement)
+            Dim Archivo = ArchivoPFX(Tienda("noCertificado"))
+            If Not IO.File.Exists(Archivo) Then Throw New ApplicationException("No existe el archivo pfx del almacén (" & Archivo & "); créelo en Herramientas, Crear archivo pfx.")
+            Dim pfx As Pkcs12Store
+            Using Entrada = IO.File.OpenRead(Archivo)
+                pfx = New Pkcs12Store(Entrada, Tienda("Password del certificado").ToString.ToCharArray)
+            End Using
+            Dim Nombre = pfx.Aliases.Cast(Of String).First(AddressOf pfx.IsKeyEntry)
+            Elemento.SetAttribute("Certificado", Convert.ToBase64String(pfx.GetCertificate(Nombre).Certificate.GetEncoded()))
+            Dim Firma = SignerUtilities.GetSigner("SHA256WITHRSA")
+            Firma.Init(True, pfx.GetKey(Nombre).Key)
+            Dim Cadena = Text.Encoding.UTF8.GetBytes(CadenaOriginal(Elemento))
+            Firma.BlockUpdate(Cadena, 0, Cadena.Length)
+            Elemento.SetAttribute("Sello", Convert.ToBase64String(Firma.GenerateSignature()))
         End Sub
 
         ' Agrega al padre el elemento cfdi:Nombre con sus atributos en pares nombre, valor (Nothing no se escribe).
@@ -172,14 +177,28 @@ Namespace clsAVI5
             End Using
         End Function
 
-        ' Cancela en el servicio el comprobante con ese UUID (motivo del SAT 01 a 04) y regresa el acuse.
-        Public Shared Function Cancelar(ByVal UUID As String, ByVal Motivo As String, ByVal FolioSustitucion As String) As String
-            Return Servicio("cancelar?uuid=" & UUID & "&motivo=" & Motivo & "&folioSustitucion=" & FolioSustitucion, "")
-        End Function
+        ' Cancela el comprobante del almacen con ese UUID con el motivo del SAT (01 a 04; el 01 con el UUID
+        ' del que lo sustituye): la solicitud va sellada con el pfx del almacen al servicio de timbrado, el
+        ' comprobante queda cancelado con su acuse y sus ventas quedan sin factura.
+        Public Sub Cancela(ByVal UUID As String, ByVal Motivo As String, ByVal FolioSustitucion As String, ByVal Usuario As String)
+            Dim Factura = clsAccesarBdD.ConsultaRegistro(Servidor, BaseDeDatos, "AVI036FAC", "UUID", UUID, "Almacen", Almacen)
+            If CBool(Factura("Cancelada")) Then Throw New ApplicationException("Ya fue cancelada el " & Format(CDate(Factura("Fecha de cancelacion")), "dd/MM/yyyy HH:mm") & ".")
+            Dim Sustituto = If(Motivo = "01", FolioSustitucion.Trim.ToUpper, Nothing)
+            If Motivo = "01" AndAlso Sustituto = "" Then Throw New ApplicationException("El motivo 01 requiere el UUID del comprobante que la sustituye.")
+            Dim Doc As New XmlDocument
+            Dim Solicitud = Nodo(Doc, "Cancelacion", "RfcEmisor", Tienda("RFC"), "Fecha", Now.ToString("s"), "Certificado", "", "Sello", "")
+            Nodo(Solicitud, "Folio", "UUID", Factura("UUID"), "Motivo", Motivo, "FolioSustitucion", Sustituto)
+            Sella(Solicitud)
+            Dim Datos As Object() = {"@a", Almacen, "@u", Factura("UUID"), "@us", Usuario, "@fa", Now}
+            clsAccesarBdD.Ejecuta(Servidor, BaseDeDatos, "UPDATE AVI036FAC SET [Cancelada] = 1, [Motivo de cancelacion] = @m, [Folio sustitucion] = @fs, [Acuse] = @ac, [Fecha de cancelacion] = @fa, [Usuario] = @us, [Fecha de actualizacion] = @fa WHERE [Almacen] = @a AND [UUID] = @u",
+                                  Datos.Concat({"@m", Motivo, "@fs", Sustituto, "@ac", Servicio("cancelar", Doc.OuterXml)}).ToArray)
+            clsAccesarBdD.Ejecuta(Servidor, BaseDeDatos, "UPDATE AVI028VTA SET [Serie] = NULL, [Folio] = NULL, [UUID] = NULL, [Factura global] = 0, [Usuario] = @us, [Fecha de actualizacion] = @fa WHERE [Almacen] = @a AND [UUID] = @u", Datos)
+        End Sub
 
         ' Muestra el comprobante timbrado en su ventana, un renglon por concepto, con el reporte
-        ' rptFactura + version [+ PPD].rpt junto al programa.
-        Public Shared Function Muestra(ByVal XML As String) As Form
+        ' rptFactura + version [+ PPD].rpt, o rptNotaDeCredito.rpt la de una nota de credito (junto al
+        ' programa, o RutaDeReportes + Prefijo + el nombre).
+        Public Shared Function Muestra(ByVal XML As String, Optional ByVal RutaDeReportes As String = "", Optional ByVal Prefijo As String = "") As Form
             Dim Doc As New XmlDocument
             Doc.LoadXml(XML)
             Dim C = Doc.DocumentElement
@@ -192,8 +211,9 @@ Namespace clsAVI5
                 Renglones.Rows.Add(C.GetAttribute("Serie"), C.GetAttribute("Folio"), Timbre.GetAttribute("UUID"), Receptor.GetAttribute("Rfc"), Receptor.GetAttribute("Nombre"), Concepto.GetAttribute("Descripcion"),
                                    Concepto.GetAttribute("Cantidad"), Concepto.GetAttribute("ValorUnitario"), Concepto.GetAttribute("Importe"), C.GetAttribute("Total"))
             Next
-            Dim Reporte = "rptFactura" & C.GetAttribute("Version").Replace(".", "") & If(C.GetAttribute("MetodoPago") = "PPD", "PPD", "") & ".rpt"
-            Return clsProcGenerales.ucReporteBase.Ventana("FACTURA " & C.GetAttribute("Serie") & "-" & C.GetAttribute("Folio"), clsProcGenerales.ucReporteBase.Documento("", "", Reporte, Renglones))
+            Dim Nota = C.GetAttribute("TipoDeComprobante") = "E"
+            Dim Reporte = If(Nota, "rptNotaDeCredito", "rptFactura" & C.GetAttribute("Version").Replace(".", "") & If(C.GetAttribute("MetodoPago") = "PPD", "PPD", "")) & ".rpt"
+            Return clsProcGenerales.ucReporteBase.Ventana(If(Nota, "NOTA DE CREDITO ", "FACTURA ") & C.GetAttribute("Serie") & "-" & C.GetAttribute("Folio"), clsProcGenerales.ucReporteBase.Documento(RutaDeReportes, Prefijo, Reporte, Renglones))
         End Function
     End Class
 End Namespace

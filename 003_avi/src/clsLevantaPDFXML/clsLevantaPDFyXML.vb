@@ -1,19 +1,18 @@
 Namespace clsLevantaPDFXML
 
-    ' Sube al servidor el PDF y el XML de una factura PUE. Ningun issue lo llena todavia.
+    ' Los archivos (PDF, XML) de la factura de una venta (PUE): AVI037ARV.
     Public Class clsLevantaPDFyXML
-        Public Property BaseDeDatos As String
-        Public Property Servidor As String
+        Inherits clsArchivosBase
+
         Public Property Almacen As Integer
         Public Property Caja As Integer
         Public Property Operacion As Long
-        Public Property NombrePDF As String
-        Public Property ArchivoPDF As String
-        Public Property NombreXML As String
-        Public Property ArchivoXML As String
-        Public Property NombreCXML As String
-        Public Property ArchivoCXML As String
-        ' Pendiente: trabajo «Subir facturas PUE» (sin issue); al asignarla se suben los archivos.
-        Public Property Actualizar As Boolean
+        Protected Overrides ReadOnly Property Tabla As String = "AVI037ARV"
+
+        Protected Overrides ReadOnly Property Llave As Object()
+            Get
+                Return {"Almacen", Almacen, "Caja", Caja, "Operacion", Operacion}
+            End Get
+        End Property
     End Class
 End Namespace

@@ -45,5 +45,16 @@ Namespace clsProcGenerales
         Public Shared Function Cuadricula() As DataGridView
             Return New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .MultiSelect = False}
         End Function
+
+        ' Cuadricula en la que solo se escribe en la columna Editable (marcar renglones, cantidades).
+        Public Shared Function Cuadricula(ByVal Editable As String) As DataGridView
+            Dim Grid As New DataGridView With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False}
+            AddHandler Grid.DataBindingComplete, Sub()
+                                                     For Each Columna As DataGridViewColumn In Grid.Columns
+                                                         Columna.ReadOnly = Columna.Name <> Editable
+                                                     Next
+                                                 End Sub
+            Return Grid
+        End Function
     End Class
 End Namespace
