@@ -15,7 +15,6 @@ Public Class CajaTests
         Ventana = Global.AVI5.My.MyProject.Forms.mdiAVI5
         gUsuario = "cajero" : gPassword = "secreto" : gNombre = "Cajero Uno"
         Almacen = 81 : Caja = 2 : ClienteGenerico = 1
-        Ticket5880 = False : IVAEnTodosLosProductos = False : ManejaSistemaDePuntos = False
         CreaAlmacen(81, "PAPELERIA CENTRO")
         CreaUsuario("cajero", "secreto", 5)
         For Each Tabla In {"AVI027APE", "AVI028VTA", "AVI029DVT", "AVI030VAL", "AVI015PRO", "AVI042PLP"}

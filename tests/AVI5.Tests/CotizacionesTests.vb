@@ -14,7 +14,6 @@ Public Class CotizacionesTests
         Ventana = Principal()
         gUsuario = "cajero" : gPassword = "secreto" : gNombre = "Cajero Uno"
         Almacen = 83 : Caja = 1 : ClienteGenerico = 1
-        Ticket5880 = False : IVAEnTodosLosProductos = False : ManejaSistemaDePuntos = False
         CreaAlmacen(83, "FERRETERIA NORTE")
         CreaUsuario("cajero", "secreto", 5)
         For Each Tabla In {"AVI027APE", "AVI028VTA", "AVI029DVT", "AVI034COT", "AVI035DCO", "AVI015PRO", "AVI042PLP"}

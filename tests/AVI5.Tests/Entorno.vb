@@ -22,6 +22,8 @@ Module Entorno
         mdlDefinicionesGlobales.Server = Servidor
         mdlDefinicionesGlobales.BaseDeDatos = BaseDeDatos
         Global.AVI5.My.MyProject.Forms.mdiAVI5 = Nothing
+        ' Los datos del almacen que deja Main2, los de un almacen nuevo.
+        IVAEnTodosLosProductos = False : Ticket5880 = False : ManejaSistemaDePuntos = False
     End Sub
 
     ''' <summary>Sin saldos por cobrar ni por pagar: Main2 no abre entonces su resumen de saldos.</summary>
