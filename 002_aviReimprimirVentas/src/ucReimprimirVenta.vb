@@ -7,10 +7,10 @@ Public Class ucReimprimirVenta
     Public Property PermitirSeleccionarAlmacen As Boolean
     Private WithEvents cbAlmacen As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 250}
     Private ReadOnly cbCaja As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 250}
-    Private ReadOnly dtpFecha As New DateTimePicker With {.Format = DateTimePickerFormat.Short}
+    Private ReadOnly dtpFecha As DateTimePicker = Calendario(Today)
     Private WithEvents btnMostrar As New Button With {.Text = "Mostrar"}
     Private WithEvents btnReimprimir As New Button With {.Text = "Reimprimir"}
-    Private ReadOnly dgvVentas As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .MultiSelect = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
+    Private ReadOnly dgvVentas As DataGridView = clsProcGenerales.clsProcGenerales.Cuadricula()
 
     Public Sub New()
         Dim Filtros As TableLayoutPanel = clsProcGenerales.clsProcGenerales.Renglones("Almacén", cbAlmacen, "Caja", cbCaja, "Fecha", dtpFecha, btnMostrar, btnReimprimir)

@@ -5,7 +5,7 @@ Namespace aviBorraInformacion
         Inherits clsProcGenerales.ucBase
 
         Public Property KAlmacen As Integer
-        Private ReadOnly dtpFecha As New DateTimePicker With {.Format = DateTimePickerFormat.Short}
+        Private ReadOnly dtpFecha As DateTimePicker = Calendario(Today)
         Private WithEvents btnBorrar As New Button With {.Text = "Borrar"}
 
         Public Sub New()

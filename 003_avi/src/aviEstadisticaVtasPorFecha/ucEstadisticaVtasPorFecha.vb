@@ -7,8 +7,8 @@ Namespace aviEstadisticaVtasPorFecha
         Inherits clsProcGenerales.ucReporteBase
 
         Protected PorMes As Boolean = True
-        Private ReadOnly dtpDesde As New DateTimePicker With {.Format = DateTimePickerFormat.Short, .Width = 110, .Value = New Date(Today.Year, 1, 1)}
-        Private ReadOnly dtpHasta As New DateTimePicker With {.Format = DateTimePickerFormat.Short, .Width = 110}
+        Private ReadOnly dtpDesde As DateTimePicker = Calendario(New Date(Today.Year, 1, 1))
+        Private ReadOnly dtpHasta As DateTimePicker = Calendario(Today)
 
         Public Sub New()
             AgregaFiltros("Desde", dtpDesde, "Hasta", dtpHasta)

@@ -10,8 +10,8 @@ Namespace aviFacturaGlobal
         ' La pone la ventana principal (EmisorRegimenFiscal); el emisor lleva el del almacen, el mismo dato.
         Public Property RegimenFiscal As String
         Private ReadOnly cbPeriodicidad As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 200}
-        Private ReadOnly dtpDesde As New DateTimePicker With {.Format = DateTimePickerFormat.Short}
-        Private ReadOnly dtpHasta As New DateTimePicker With {.Format = DateTimePickerFormat.Short}
+        Private ReadOnly dtpDesde As DateTimePicker = Calendario(Today)
+        Private ReadOnly dtpHasta As DateTimePicker = Calendario(Today)
         Private WithEvents btnFacturar As New Button With {.Text = "Facturar"}
 
         Public Overrides Sub InicializarControl()

@@ -6,7 +6,7 @@ Namespace aviRptCorteDeCaja
         Inherits clsProcGenerales.ucReporteBase
 
         Public Property Caja As Integer
-        Private ReadOnly dtpFecha As New DateTimePicker With {.Format = DateTimePickerFormat.Short}
+        Private ReadOnly dtpFecha As DateTimePicker = Calendario(Today)
 
         Public Sub New()
             AgregaFiltros("Fecha", dtpFecha)

@@ -5,7 +5,7 @@ Namespace aviRptVentasDiarias
     Public Class ucRptVentasDiarias
         Inherits clsProcGenerales.ucReporteBase
 
-        Private ReadOnly dtpFecha As New DateTimePicker With {.Format = DateTimePickerFormat.Short, .Width = 110}
+        Private ReadOnly dtpFecha As DateTimePicker = Calendario(Today)
 
         Public Sub New()
             AgregaFiltros("Fecha", dtpFecha)

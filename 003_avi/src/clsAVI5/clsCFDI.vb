@@ -165,7 +165,6 @@ Namespace clsAVI5
         End Function
 
         ' Llama al servicio de timbrado; su negativa llega como excepcion con el mensaje del servicio.
-        ' La opcion se lee del archivo en cada llamada, asi un cambio vale sin reiniciar el programa.
         Friend Shared Function Servicio(ByVal Operacion As String, ByVal Contenido As String) As String
             Dim URL = System.Configuration.ConfigurationManager.AppSettings("ServicioDeTimbrado")
             Using Cliente As New WebClient With {.Encoding = Text.Encoding.UTF8}

@@ -12,8 +12,7 @@ Namespace clsProcGenerales
         Protected Apertura As DataRow
         Protected ReadOnly txtFondo As New TextBox With {.Width = 120, .ReadOnly = True}
         Protected ReadOnly txtEstado As New TextBox With {.Width = 120, .ReadOnly = True}
-        Protected ReadOnly dgvRenglones As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
-            .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .MultiSelect = False}
+        Protected ReadOnly dgvRenglones As DataGridView = clsProcGenerales.Cuadricula()
 
         Protected Sub Muestra(ByVal ConRenglones As Boolean, ByVal ParamArray Adicionales() As Object)
             Dim Nombre As String = ""

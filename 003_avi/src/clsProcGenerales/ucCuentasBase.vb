@@ -18,8 +18,7 @@ Namespace clsProcGenerales
         Protected ReadOnly Encabezado As New List(Of Object)
         Protected ReadOnly CapturaDePago As New List(Of Object)
         Private WithEvents cboTercero As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 300}
-        Private WithEvents dgvDocumentos As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
-            .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .MultiSelect = False}
+        Private WithEvents dgvDocumentos As DataGridView = clsProcGenerales.Cuadricula()
         Private ReadOnly dgvPagos As New DataGridView With {.Dock = DockStyle.Bottom, .Height = 150, .ReadOnly = True, .AllowUserToAddRows = False}
         Private ReadOnly dtpPago As DateTimePicker = Calendario(Today)
         Private ReadOnly txtImporte As New TextBox With {.Width = 110}

@@ -5,8 +5,8 @@ Namespace clsRevisionDeVentas
     Public Class ucRevisionDeVentas
         Inherits clsProcGenerales.ucBase
 
-        Private ReadOnly dtpDesde As New DateTimePicker With {.Format = DateTimePickerFormat.Short}
-        Private ReadOnly dtpHasta As New DateTimePicker With {.Format = DateTimePickerFormat.Short}
+        Private ReadOnly dtpDesde As DateTimePicker = Calendario(Today)
+        Private ReadOnly dtpHasta As DateTimePicker = Calendario(Today)
         Private WithEvents btnMostrar As New Button With {.Text = "Mostrar"}
         Private WithEvents dgvVentas As DataGridView = clsProcGenerales.clsProcGenerales.Cuadricula()
         Private ReadOnly dgvRenglones As DataGridView = clsProcGenerales.clsProcGenerales.Cuadricula()
