@@ -57,13 +57,12 @@ Public Class CuentasTests
     ' Una venta a credito por la caja (Operar Caja): un producto de 100 al cliente 9101, que tiene
     ' limite de credito. Regresa su credito, que vence a los DiasDeCredito.
     Private Function VentaPorLaCaja() As Integer
-        Caja = 9 : ClienteGenerico = 1 : gUsuario = "cajero" : gPassword = "c"
+        ClienteGenerico = 1
         CreaAlmacen(71, "Tienda Centro")
-        CreaUsuario("cajero", "c", 5)
-        For Each Tabla In {"AVI027APE", "AVI028VTA", "AVI029DVT"}
+        For Each Tabla In {"AVI028VTA", "AVI029DVT"}
             Ejecuta(BaseDeDatos, "DELETE FROM " & Tabla & " WHERE Almacen = 71 AND Caja = 9")
         Next
-        AbreCajaHoy(0)
+        CajaAbiertaHoy(9)
         Ejecuta(BaseDeDatos, "DELETE FROM AVI017CLI WHERE Cliente = 9101")
         Ejecuta(BaseDeDatos, "INSERT INTO AVI017CLI (Cliente, Nombre, [Limite de credito]) VALUES (9101, 'CLIENTE 9101', 500)")
         Ejecuta(BaseDeDatos, "DELETE FROM AVI015PRO WHERE Almacen = 71 AND Producto = 9101")

@@ -15,10 +15,8 @@ Public Class FacturasTests
     ' La caja 1 abierta hoy con su cajero, el IVA y los precios de la lista 1, y el cliente 2 con
     ' credito: para vender por la caja.
     Private Sub CajaAbierta()
-        Caja = 1 : ClienteGenerico = 1 : gUsuario = "cajero" : gPassword = "c"
-        CreaUsuario("cajero", "c", 5)
-        Ejecuta(BaseDeDatos, "DELETE FROM AVI027APE WHERE Almacen = @a", "@a", Almacen)
-        AbreCajaHoy(0)
+        ClienteGenerico = 1
+        CajaAbiertaHoy(1)
         Ejecuta(BaseDeDatos, "DELETE FROM AVI025IMP")
         Ejecuta(BaseDeDatos, "INSERT INTO AVI025IMP (Impuesto, Descripcion, Tasa) VALUES (1, 'IVA', 0.16), (2, 'EXENTO', 0)")
         Ejecuta(BaseDeDatos, "DELETE FROM AVI042PLP WHERE Almacen = @a", "@a", Almacen)

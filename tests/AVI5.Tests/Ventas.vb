@@ -11,6 +11,14 @@ Module Ventas
         Ejecuta(BaseDeDatos, "INSERT INTO AVI027APE (Almacen, Caja, Fecha, Fondo) VALUES (@a, @c, @f, @fondo)", "@a", Almacen, "@c", Caja, "@f", Today, "@fondo", Fondo)
     End Sub
 
+    ''' <summary>El cajero autorizado (gUsuario) y la caja NumeroDeCaja del almacen abierta hoy.</summary>
+    Sub CajaAbiertaHoy(NumeroDeCaja As Integer)
+        Caja = NumeroDeCaja : gUsuario = "cajero" : gPassword = "c"
+        CreaUsuario("cajero", "c", 5)
+        Ejecuta(BaseDeDatos, "DELETE FROM AVI027APE WHERE Almacen = @a AND Caja = @c", "@a", Almacen, "@c", Caja)
+        AbreCajaHoy(0)
+    End Sub
+
     ''' <summary>Escribe el producto y la cantidad y da Agregar.</summary>
     Sub Agrega(f As Control, Producto As String, Cantidad As String)
         Campo(f, "Producto").Text = Producto

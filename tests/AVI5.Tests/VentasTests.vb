@@ -50,16 +50,14 @@ Public Class VentasTests
     <Fact>
     Public Sub VentasDiariasListaLasDelDiaPorCajaConLasCanceladasMarcadas()
         ' Hoy por la caja, al cliente 9 con IVA: dos ventas en la caja 1 (la segunda se cancela) y una en la 2.
-        ClienteGenerico = 9 : IVAEnTodosLosProductos = True : gUsuario = "cajero" : gPassword = "c"
-        CreaUsuario("cajero", "c", 5)
-        For Each Tabla In {"AVI027APE", "AVI015PRO", "AVI042PLP"}
+        ClienteGenerico = 9 : IVAEnTodosLosProductos = True
+        For Each Tabla In {"AVI015PRO", "AVI042PLP"}
             Ejecuta(BaseDeDatos, "DELETE FROM " & Tabla & " WHERE [Almacen] = 75")
         Next
         Ejecuta(BaseDeDatos, "INSERT INTO AVI015PRO ([Almacen], [Producto], [Descripcion]) VALUES (75, 1, 'UNO'), (75, 2, 'DOS'), (75, 3, 'TRES')")
         Ejecuta(BaseDeDatos, "INSERT INTO AVI042PLP ([Almacen], [Producto], [Lista de precios], [Precio]) VALUES (75, 1, 1, 50), (75, 2, 1, 100), (75, 3, 1, 10)")
         For Each c In {2, 1}
-            Caja = c
-            AbreCajaHoy(0)
+            CajaAbiertaHoy(c)
         Next
         For Each v In {(1, 2, 1), (1, 1, 1), (2, 3, 2)}
             Caja = v.Item1
