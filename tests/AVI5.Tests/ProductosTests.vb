@@ -199,7 +199,7 @@ Public Class ProductosTests
         CreaProducto(1, "UNO", 1, 10, 0, 13, 11)
         CreaProducto(2, "DOS", 1, 20, 0, 26, 22)
         Dim f = Abre(Ventana.ProdAjuIDExcel)
-        Dim Vistas = Responder(Paso("ACTUALIZA DESDE EXCEL"), Paso("ACTUALIZA DESDE EXCEL"))
+        Dim Vistas = Responder(Paso("ACTUALIZA DESDE EXCEL"), Paso("ACTUALIZA DESDE EXCEL"), Paso("ACTUALIZA DESDE EXCEL"))
         Campo(f, "Archivo").Text = Libro({"Clave", "Descripcion"}, {1, "SIN CLAVE"})
         Clic(f, "Actualizar")
         Assert.Equal({"UNO", "DOS"}, Datos("SELECT Descripcion FROM AVI015PRO ORDER BY Producto"))
@@ -207,9 +207,12 @@ Public Class ProductosTests
         Clic(f, "Vista previa")
         Assert.Equal(3, Controles(Of DataGridView)(f)(0).Rows.Count)
         Clic(f, "Actualizar")
+        ' Otro archivo sin Vista previa: Actualizar aplica el que se nombra.
+        Campo(f, "Archivo").Text = Libro({"Producto", "MAYOREO"}, {2, 23})
+        Clic(f, "Actualizar")
         Assert.Equal({"ACTUALIZA DESDE EXCEL: La hoja no tiene la columna Producto (la clave de los productos). No se actualiza nada.",
-                      "ACTUALIZA DESDE EXCEL: Se actualizaron 2 productos. No existen los productos: 999."}, Vistas)
-        Assert.Equal({"1|UNO NUEVO|12.50|16.00|11.00", "2|DOS NUEVO|21.00|27.00|22.00"},
+                      "ACTUALIZA DESDE EXCEL: Se actualizaron 2 productos. No existen los productos: 999.", "ACTUALIZA DESDE EXCEL: Se actualizaron 1 productos."}, Vistas)
+        Assert.Equal({"1|UNO NUEVO|12.50|16.00|11.00", "2|DOS NUEVO|21.00|27.00|23.00"},
                      Datos("SELECT p.Producto, p.Descripcion, p.Costo, m.Precio, y.Precio FROM AVI015PRO p JOIN AVI042PLP m ON m.Producto = p.Producto AND m.[Lista de precios] = 1 JOIN AVI042PLP y ON y.Producto = p.Producto AND y.[Lista de precios] = 2 ORDER BY p.Producto"))
         f.Close()
     End Sub

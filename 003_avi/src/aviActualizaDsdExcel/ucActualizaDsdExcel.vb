@@ -65,7 +65,7 @@ Namespace aviActualizaDsdExcel
         End Sub
 
         Private Sub btnActualizar_Click(sender As Object, e As EventArgs) Handles btnActualizar.Click
-            If Hoja Is Nothing Then VistaPrevia()
+            VistaPrevia()
             If Hoja Is Nothing Then Exit Sub
             Dim Productos As DataTable = clsAVI5.clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT * FROM AVI015PRO WHERE [Almacen] = @Almacen", "@Almacen", Almacen)
             Dim Listas As DataTable = clsAVI5.clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT [Lista de precios], [Descripcion] FROM AVI024PGE")
