@@ -21,7 +21,7 @@ Public Class ucReimprimirVenta
     End Sub
 
     Public Overrides Sub InicializarControl()
-        Dim Almacenes As DataTable = clsAVI5.clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT [Almacen], [Nombre], [Prefijo] FROM AVI002ALM ORDER BY [Nombre]")
+        Dim Almacenes As DataTable = clsAVI5.clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT [Almacen], [Nombre] FROM AVI002ALM ORDER BY [Nombre]")
         If Not PermitirSeleccionarAlmacen Then Almacenes.DefaultView.RowFilter = "Almacen = " & Almacen
         cbAlmacen.DisplayMember = "Nombre"
         cbAlmacen.ValueMember = "Almacen"
@@ -40,10 +40,9 @@ Public Class ucReimprimirVenta
         dgvVentas.DataSource = aviRptVentasDiarias.ucRptVentasDiarias.Ventas(Servidor, BaseDeDatos, cbAlmacen.SelectedValue, dtpFecha.Value, cbCaja.SelectedValue)
     End Sub
 
-    ' La nota de la venta elegida, con el reporte que lleva el prefijo del almacen.
+    ' La nota de la venta elegida.
     Private Sub btnReimprimir_Click(sender As Object, e As EventArgs) Handles btnReimprimir.Click
         If dgvVentas.CurrentRow Is Nothing Then Exit Sub
-        PFIJO = cbAlmacen.SelectedItem("Prefijo").ToString
         Using Nota As New frmNotaDeVenta
             Nota.Servidor = Servidor
             Nota.BaseDeDatos = BaseDeDatos

@@ -89,18 +89,14 @@ Public Class VentasTests
                          Clic(v, "Mostrar")
                          Return v
                      End Function
-        ' Se elige entre los almacenes; la nota se busca con el prefijo del almacen.
+        ' Se elige entre los almacenes.
         gSeleccionarAlmacen = True
         Dim f = Ventas()
         Assert.Contains("Tienda Norte", Controles(Of ComboBox)(f)(0).Items.Cast(Of DataRowView).Select(Function(r) CStr(r("Nombre"))))
         Assert.Equal({"2"}, Columna(Controles(Of DataGridView)(f)(0), 0))
-        Dim Vistas = Responder(Paso("ARCHIVO NO ENCONTRADO"))
-        Clic(f, "Reimprimir")
-        Assert.EndsWith("TrptNota.rpt necesario para generar el reporte.", Vistas.Single)
         f.Close()
 
-        ' Sin elegir almacen solo esta el del equipo; sin prefijo, la nota, y el boton que recibe el clic del usuario cambia su domicilio.
-        Ejecuta(BaseDeDatos, "UPDATE AVI002ALM SET [Prefijo] = NULL WHERE [Almacen] = 75")
+        ' Sin elegir almacen solo esta el del equipo; con su prefijo, la nota que se entrega, y el boton que recibe el clic del usuario cambia su domicilio.
         gSeleccionarAlmacen = False
         f = Ventas()
         Assert.Equal(1, Controles(Of ComboBox)(f)(0).Items.Count)
@@ -112,19 +108,19 @@ Public Class VentasTests
                             n.Close()
                         End Sub
         Dim Campos = Function(d As Form) d.Controls.Find("tbDomicilio", True)(0).Text & " / " & d.Controls.Find("tbColonia", True)(0).Text
-        Vistas = Responder(Paso("Nota de Venta", Domicilio),
-                           Paso("Domicilio de Entrega", Sub(d)
-                                                            Notas.Add(Campos(d))
-                                                            d.Controls.Find("tbDomicilio", True)(0).Text = "HIDALGO 12"
-                                                            d.Controls.Find("tbColonia", True)(0).Text = "CENTRO"
-                                                            Clic(d, "&Registrar")
-                                                        End Sub),
-                           Paso("Nota de Venta", Domicilio),
-                           Paso("Domicilio de Entrega", Sub(d)
-                                                            Notas.Add(Campos(d))
-                                                            Clic(d, "&Eliminar")
-                                                        End Sub),
-                           Paso("ELIMINAR DOMICILIO DE ENTREGA", Sub(m) Clic(m, "Yes")))
+        Dim Vistas = Responder(Paso("Nota de Venta", Domicilio),
+                               Paso("Domicilio de Entrega", Sub(d)
+                                                                Notas.Add(Campos(d))
+                                                                d.Controls.Find("tbDomicilio", True)(0).Text = "HIDALGO 12"
+                                                                d.Controls.Find("tbColonia", True)(0).Text = "CENTRO"
+                                                                Clic(d, "&Registrar")
+                                                            End Sub),
+                               Paso("Nota de Venta", Domicilio),
+                               Paso("Domicilio de Entrega", Sub(d)
+                                                                Notas.Add(Campos(d))
+                                                                Clic(d, "&Eliminar")
+                                                            End Sub),
+                               Paso("ELIMINAR DOMICILIO DE ENTREGA", Sub(m) Clic(m, "Yes")))
         Clic(f, "Reimprimir")
         Clic(f, "Reimprimir")
         Assert.Equal({"4 PRODUCTO 1 20.00", "4 PRODUCTO 2 100.00", " / ", "HIDALGO 12", "HIDALGO 12",
