@@ -110,18 +110,16 @@ Public Class CotizacionesTests
     Public Sub ReimprimirTicketMuestraOtraVezElTicketDeLaVenta()
         AbreCajaHoy(0)
         Dim Operacion = Vende(1, "EFECTIVO", 1, "1")
-        Dim f As New frmReimprimirTicket
-        With f.UcReimprimirTicket1
-            .Servidor = Server : .BaseDeDatos = BaseDeDatos : .Almacen = Almacen : .NombreDeUsuario = gNombre
-            .InicializarControl()
-        End With
-        f.Show()
-        Campo(f, "Caja").Text = "1"
+        Dim c = Abre(Ventana.VtasVtasOCaja)
+        Clic(c, "Reimprimir ticket")
+        Dim f = Application.OpenForms.OfType(Of frmReimprimirTicket).Single
+        Assert.Equal("1", Campo(f, "Caja").Text)
         Campo(f, "Operacion").Text = CStr(Operacion)
         Clic(f, "Reimprimir")
         Dim t = Impreso("Ticket 001-" & Operacion)
         Assert.Equal("Ticket de venta (80 mm)", t.Titulo)
         Assert.Equal({"MARTILLO 100.00", "SUBTOTAL 100.00", "IMPUESTO 16% 16.00", "TOTAL 116.00", "EFECTIVO 116.00"}, t.Renglones.SkipWhile(Function(r) Not r.StartsWith("MARTILLO")).Take(5))
         f.Close()
+        c.Close()
     End Sub
 End Class

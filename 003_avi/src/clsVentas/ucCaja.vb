@@ -22,13 +22,15 @@ Namespace clsVentas
         Private ReadOnly txtCotizacion As New TextBox With {.Width = 100}
         Private WithEvents btnCotizacion As New Button With {.Text = "Cargar cotizacion", .AutoSize = True}
         Private Cotizacion As Object
+        Public Event btnReimprimirTicketClick(sender As Object, e As EventArgs)
+        Private WithEvents btnReimprimirTicket As New Button With {.Text = "Reimprimir ticket", .AutoSize = True}
 
         Public Sub New()
             cbFormaDePago.Items.AddRange({"EFECTIVO", "CREDITO"})
         End Sub
 
         Protected Overrides Function Pago() As Object()
-            Return {"Cotizacion", txtCotizacion, "", btnCotizacion, "Forma de pago", cbFormaDePago, "Importe recibido", txtRecibido, "Cambio", txtCambio, "", btnCobrar}
+            Return {"Cotizacion", txtCotizacion, "", btnCotizacion, "Forma de pago", cbFormaDePago, "Importe recibido", txtRecibido, "Cambio", txtCambio, "", btnCobrar, "", btnReimprimirTicket}
         End Function
 
         Public Overrides Sub ControlesEnInicioDeOperacion()
@@ -76,6 +78,11 @@ Namespace clsVentas
             End Try
             clsImprimirTicket.clsImprimirTicket.Muestra(Servidor, BaseDeDatos, Almacen, Caja, Operacion, Ticket5880, RutaDeReportes, Prefijo)
             ControlesEnInicioDeOperacion()
+        End Sub
+
+        ' La ventana de reimprimir ticket la abre quien hospeda la caja.
+        Private Sub btnReimprimirTicket_Click(sender As Object, e As EventArgs) Handles btnReimprimirTicket.Click
+            RaiseEvent btnReimprimirTicketClick(Me, e)
         End Sub
 
         ' Carga la cotizacion escrita en una venta nueva si existe y sigue vigente; si no, lo avisa.

@@ -10,7 +10,9 @@ Namespace clsVentas
 
         Protected Venta As DataRow
         Protected Renglones As DataTable
-        Protected Caja, Operacion As Integer
+        ' La caja que se busca (la da quien abre el control, como la caja abierta).
+        Public Property Caja As Integer
+        Protected Operacion As Integer
         Private ReadOnly txtCaja As New TextBox With {.Width = 100}
         Private ReadOnly txtOperacion As New TextBox With {.Width = 100}
         Private WithEvents btnBuscar As New Button With {.Text = "Buscar"}
@@ -37,6 +39,7 @@ Namespace clsVentas
             Controls.Clear()
             Controls.Add(dgvRenglones)
             Controls.Add(Panel)
+            If Caja > 0 Then txtCaja.Text = CStr(Caja)
         End Sub
 
         ' Lee la venta de la caja y operacion escritas; si no existe lo avisa y regresa False.
