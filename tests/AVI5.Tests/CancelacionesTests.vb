@@ -93,7 +93,8 @@ Public Class CancelacionesTests
     <Fact>
     Public Sub UnaNotaDeCreditoPorLoDevueltoOPorUnImporteSeTimbraYMayorQueLaFacturaSeRechaza()
         Tienda(94)
-        Venta(1, 1, Today, "EFECTIVO", {1D, 3D, 10.5D, 0.16D}, {2D, 1D, 100D, 0D})
+        ' 789.75: cada parte de una nota por importe y su impuesto se redondean por separado.
+        Venta(1, 1, Today, "EFECTIVO", {1D, 3D, 10.5D, 0.16D}, {2D, 1D, 100D, 0D}, {1D, 1D, 563.11D, 0.16D})
         Facturar(1)
         Dim f = Abre(Ventana.VtasNDCGNota)
         Campo(f, "Serie").Text = "F"
@@ -102,15 +103,15 @@ Public Class CancelacionesTests
         CType(Controles(Of DataGridView)(f)(0).DataSource, DataTable).Rows(0)("Devolver") = 1
         Clic(f, "Generar nota")
         Assert.Equal("NOTA DE CREDITO F-2: Nota de credito CFDI 4.0 (egreso)", Mostrada("NOTA DE CREDITO "))
-        Campo(f, "Importe de la nota").Text = "68.27"
+        Campo(f, "Importe de la nota").Text = "400.00"
         Clic(f, "Generar nota")
         Mostrada("NOTA DE CREDITO ")
-        Campo(f, "Importe de la nota").Text = "200"
+        Campo(f, "Importe de la nota").Text = "800"
         Dim Vistas = Responder(Paso("NOTA DE CREDITO"))
         Clic(f, "Generar nota")
-        Assert.Equal("NOTA DE CREDITO: El importe de la nota (200.00) es mayor que el de la factura (136.54).", Vistas.Single)
+        Assert.Equal("NOTA DE CREDITO: El importe de la nota (800.00) es mayor que el de la factura (789.75).", Vistas.Single)
         Dim Notas = clsAVI5.clsAccesarBdD.Tabla(Servidor, BaseDeDatos, "SELECT n.[Tipo de comprobante], n.[Total], n.[XML] FROM AVI036FAC n JOIN AVI036FAC f ON f.[UUID] = n.[UUID relacionado] WHERE f.[Almacen] = 94 AND f.[Folio] = 1 ORDER BY n.[Folio]")
-        Assert.Equal({"E 12.18", "E 68.27"}, Notas.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & Format(r(1), "0.00")))
+        Assert.Equal({"E 12.18", "E 400.00"}, Notas.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & Format(r(1), "0.00")))
         Assert.Contains("<cfdi:CfdiRelacionados TipoRelacion=""01"">", Notas.Rows(0)("XML"))
     End Sub
 

@@ -64,6 +64,14 @@ Namespace aviNotaDeCredito
                 If Base > 0 Then Nota.Rows.Add(Nota.Rows.Count, r("ClaveProdServ"), r("NoIdentificacion"), Cantidad, r("ClaveUnidad"), r("Descripcion"), If(Importe > 0, Base, r("ValorUnitario")), Base, r("Tasa"), Math.Round(Base * r("Tasa"), 2))
             Next
             Dim Total = Nota.Rows.Cast(Of DataRow).Sum(Function(r) CDec(r("Base")) + CDec(r("Impuesto")))
+            ' Por importe, lo que el redondeo deja de mas o de menos va al primer concepto que lo toma exacto con su impuesto.
+            For Each r As DataRow In Nota.Rows
+                If Importe = 0 OrElse Total = Importe Then Exit For
+                Dim Base As Decimal = r("Base") + Math.Round((Importe - Total) / (1 + r("Tasa")), 2), Impuesto As Decimal = Math.Round(Base * r("Tasa"), 2)
+                If Base + Impuesto - r("Base") - r("Impuesto") <> Importe - Total Then Continue For
+                r("Base") = Base : r("ValorUnitario") = Base : r("Impuesto") = Impuesto
+                Total = Importe
+            Next
             If Nota.Rows.Count = 0 Then
                 MsgBox("Busque la factura e indique lo devuelto o el importe de la nota.", MsgBoxStyle.Exclamation, "NOTA DE CREDITO")
             ElseIf Total > CDec(Factura("Total")) Then
