@@ -10,7 +10,7 @@ Namespace aviCancelarFactura
         Private ReadOnly txtSustitucion As New TextBox With {.Width = 300}
         Protected WithEvents btnCancelar As New Button With {.AutoSize = True}
         ' El motivo, el UUID que la sustituye y el boton, para acomodarlos con Acomoda.
-        Protected ReadOnly Cancelacion As Object() = {"Motivo", cbMotivo, "UUID que la sustituye", txtSustitucion, btnCancelar}
+        Protected ReadOnly Cancelacion As Object() = {"Motivo", cbMotivo, "UUID que la sustituye", txtSustitucion, "", btnCancelar}
 
         Public Sub New(ByVal Accion As String)
             btnCancelar.Text = Accion

@@ -15,7 +15,7 @@ Namespace aviCancelarFactura
         End Sub
 
         Public Overrides Sub InicializarControl()
-            Acomoda(DockStyle.Top, {"Desde", dtpDesde, "Hasta", dtpHasta, btnMostrar}.Concat(Cancelacion).ToArray).Height = 240
+            Acomoda(DockStyle.Top, {"Desde", dtpDesde, "Hasta", dtpHasta, "", btnMostrar}.Concat(Cancelacion).ToArray).Height = 240
             Controls.Add(dgvFacturas)
             dgvFacturas.BringToFront()
             Mostrar()

@@ -32,7 +32,7 @@ Namespace aviNotaDeCredito
         End Function
 
         Public Overrides Sub InicializarControl()
-            Acomoda(DockStyle.Top, Busqueda.Concat({btnBuscar, "Importe de la nota", txtImporte, btnGenerar}).ToArray).Height = 220
+            Acomoda(DockStyle.Top, Busqueda.Concat({"", btnBuscar, "Importe de la nota", txtImporte, "", btnGenerar}).ToArray).Height = 220
             dgvConceptos.DataSource = Conceptos
             Controls.Add(dgvConceptos)
             dgvConceptos.BringToFront()
