@@ -85,9 +85,10 @@ Public Class frmBaseDeDatos
         End If
 
         '   Formar la ruta del Servidor
-        Server = txtServidor.Text.Trim & "\" & txtInstancia.Text.Trim & "," & txtPuerto.Text.Trim
-        ' Kept so Cancel can restore Server; it always has both separators, e.g. empty instance
-        ' and port give "PC1\,".
+        ' As in btnSeleccionar_Click, each empty part drops its separator: empty instance and
+        ' port give "PC1".
+        Server = txtServidor.Text.Trim & If(txtInstancia.Text.Trim = "", "", "\" & txtInstancia.Text.Trim) & If(txtPuerto.Text.Trim = "", "", "," & txtPuerto.Text.Trim)
+        ' Kept so Cancel can restore Server.
         ServerAnterior = Server
 
         '   Poner el Formulario al FRENTE
@@ -109,6 +110,7 @@ Public Class frmBaseDeDatos
 
         If Me.txtServidor.Text.Trim = "" Then
             MsgBox("No ha especificado el nombre del servidor.", vbExclamation, "NOMBRE DEL SERVIDOR")
+            Me.Cursor = Cursors.Default
             Return
         End If
 
@@ -116,6 +118,7 @@ Public Class frmBaseDeDatos
             If Me.txtServidor.Text.Trim = "" Then
                 MsgBox("No ha especificado el nombre del servidor.", vbExclamation, "NOMBRE DEL SERVIDOR")
                 Me.txtServidor.Focus()
+                Me.Cursor = Cursors.Default
                 Return
             End If
         End If
@@ -160,7 +163,6 @@ Public Class frmBaseDeDatos
         Catch ex As Exception
             MsgBox("Prueba de comunicaciones incorrecta " & ex.Message, MsgBoxStyle.Critical, "PRUEBA DE COMUNICACIONES")
             Me.Cursor = Cursors.Default
-            End
         End Try
     End Sub
 

@@ -38,6 +38,13 @@ Public Class BaseDeDatosTests
         Assert.Equal(Entorno.Puerto, Registry.GetValue("HKEY_LOCAL_MACHINE\Software\BELTAVEL", "PTO", Nothing))
         Assert.Equal(Entorno.Servidor, AVI5.mdlDefinicionesGlobales.Server)
         Assert.Equal(0, AVI5.mdlAVI5.VerificaAccesoABaseDeDatos())
+
+        ' Sin instancia guardada, al abrirla y cancelar el servidor sigue siendo el guardado.
+        Vistas = Responder(Paso("Base de Datos", Sub(d) CType(d.Controls.Find("BtnCancelar", True)(0), Button).PerformClick()),
+                           Paso("AVI5"), Paso("Base de Datos", Sub(d) d.Close()))
+        Dim g As New AVI5.frmBaseDeDatos
+        g.ShowDialog()
+        Assert.Equal(Entorno.Servidor, AVI5.mdlDefinicionesGlobales.Server)
     End Sub
 
     <Fact>
