@@ -457,9 +457,8 @@ Public Class frmCatalogoGenerico
     End Sub
 
     ''' <summary>
-    ''' Enter clamps the typed page to the range 1 to tbPaginas. For example, 9 typed with 4 pages
-    ''' becomes 4, and 0 becomes 1. Writing the clamped value reloads that page through
-    ''' tbPagina_TextChanged.
+    ''' Enter clamps the typed page to the range 1 to tbPaginas and loads it. For example, 9 typed
+    ''' with 4 pages becomes 4, and 0 becomes 1.
     ''' </summary>
     Private Sub tbPagina_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tbPagina.KeyPress
         If e.KeyChar = Chr(13) Then
@@ -1117,12 +1116,13 @@ Public Class frmCatalogoGenerico
     End Sub
 
     ''' <summary>
-    ''' Every change to tbPagina's text reloads the grid, including changes made by code. Load, the
-    ''' navigation methods, BuscarInformacion and the Enter handler all write tbPagina. Each of
-    ''' those writes can therefore run a second query for the page just written.
+    ''' Every change to tbPagina's text made while the box does not have focus reloads the grid,
+    ''' including changes made by code. Load, the navigation methods and BuscarInformacion write
+    ''' tbPagina, so each of those writes can run a second query for the page just written. What
+    ''' the user types in the box is loaded by the Enter handler.
     ''' </summary>
     Private Sub tbPagina_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbPagina.TextChanged
-        AccionPaginaEspecifica()
+        If Not tbPagina.Focused Then AccionPaginaEspecifica()
     End Sub
 #End Region
 

@@ -113,16 +113,4 @@ Public Class ArranqueTests
         Next
         Assert.Equal({"frmCotizador", "frmMantProductos33", "frmMantProductos33"}, Ventana.MdiChildren.Select(Function(f) f.GetType().Name))
     End Sub
-
-    ' Una tecla de verdad (XTEST) a la ventana que tiene el foco, atendiendo los mensajes mientras llega.
-    Private Sub Teclea(Tecla As String)
-        Dim p = Process.Start(New ProcessStartInfo("xdotool", "key --delay 50 " & Tecla) With {.UseShellExecute = False})
-        While Not p.HasExited
-            Application.DoEvents()
-        End While
-        For i As Integer = 1 To 20
-            Threading.Thread.Sleep(10)
-            Application.DoEvents()
-        Next
-    End Sub
 End Class

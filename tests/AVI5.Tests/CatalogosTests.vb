@@ -87,6 +87,14 @@ Public Class CatalogosTests
         Assert.Equal("2", Pagina.Text)
         Pagina.Text = "1"
         Assert.Equal("1", Columna(Grid(f), 0).First)
+
+        ' Con 160 marcas son 4 paginas: se borra la pagina de la caja, se escribe 3 y Enter la muestra.
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI013MAR (Marca, Descripcion) VALUES " & String.Join(", ", Enumerable.Range(61, 100).Select(Function(i) "(" & i & ", 'MARCA " & i & "')")))
+        Clic(f, "btnInicio")
+        f.Activate() : Pagina.Focus() : CType(Pagina, TextBox).SelectionStart = 1
+        Teclea("BackSpace 3 Return")
+        Assert.Equal("3", Pagina.Text)
+        Assert.Equal("101", Columna(Grid(f), 0).First)
         f.Close()
     End Sub
 

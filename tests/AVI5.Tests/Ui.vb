@@ -108,6 +108,18 @@ Module Ui
         Return True
     End Function
 
+    ' Una tecla de verdad (XTEST) a la ventana que tiene el foco, atendiendo los mensajes mientras llega.
+    Sub Teclea(Tecla As String)
+        Dim p = Process.Start(New ProcessStartInfo("xdotool", "key --delay 50 " & Tecla) With {.UseShellExecute = False})
+        While Not p.HasExited
+            Application.DoEvents()
+        End While
+        For i As Integer = 1 To 20
+            Threading.Thread.Sleep(10)
+            Application.DoEvents()
+        Next
+    End Sub
+
     ''' <summary>Controles de ese tipo dentro del contenedor, en el orden en que se agregaron.</summary>
     Function Controles(Of T As Control)(Contenedor As Control) As List(Of T)
         Dim Lista As New List(Of T)
