@@ -516,6 +516,8 @@ Public Class frmCatalogoGenerico1
     Private Sub ClickEnBotonNuevo()
         Dim lTabla As String
 
+        ' A family needs a department.
+        If cbNivel1.SelectedIndex < 0 Then Exit Sub
         lTabla = pTabla
         Select Case lTabla
             Case "AVI008FAM"
@@ -537,6 +539,8 @@ Public Class frmCatalogoGenerico1
     Private Sub ClickEnBotonModificar()
         Dim lTabla As String
 
+        ' gRenglon can be left from rows no longer shown, e.g. after a search with no rows.
+        If gRenglon >= dgvRegistros.Rows.Count Then Exit Sub
         lTabla = pTabla
         Select Case lTabla
             Case "AVI008FAM"
@@ -561,6 +565,7 @@ Public Class frmCatalogoGenerico1
     Private Sub ClickEnBotonBorrar()
         Dim lTabla As String
 
+        If gRenglon >= dgvRegistros.Rows.Count Then Exit Sub
         lTabla = pTabla
         Select Case lTabla
             Case "AVI008FAM"
@@ -590,6 +595,7 @@ Public Class frmCatalogoGenerico1
 
             oProcGenerales.LlenarCombo(cbNivel1, ArrNivel1, lReader, "Departamento", "Descripcion", Nothing, Nothing)
         End If
+        lReader.Close()
     End Sub
 
     ''' <summary>
@@ -631,7 +637,8 @@ Public Class frmCatalogoGenerico1
     End Sub
 
     Private Sub InicializarCombos()
-        cbNivel1.SelectedIndex = 0
+        ' With no departments the combo stays empty and the catalog opens with no rows.
+        If cbNivel1.Items.Count > 0 Then cbNivel1.SelectedIndex = 0
     End Sub
 
     Private Sub LlenarCombos()

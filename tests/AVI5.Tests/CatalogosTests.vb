@@ -102,9 +102,16 @@ Public Class CatalogosTests
     Public Sub FamiliasDelDepartamentoElegido()
         Ejecuta(BaseDeDatos, "DELETE FROM AVI007DEP")
         Ejecuta(BaseDeDatos, "DELETE FROM AVI008FAM")
-        Ejecuta(BaseDeDatos, "INSERT INTO AVI007DEP (Departamento, Descripcion) VALUES (1, 'ABARROTES'), (2, 'BEBIDAS')")
-        Ejecuta(BaseDeDatos, "INSERT INTO AVI008FAM (Departamento, Familia, Descripcion) VALUES (1, 1, 'ACEITES'), (2, 1, 'AGUAS'), (2, 2, 'JUGOS')")
+        ' Sin departamentos el catalogo abre vacio y sus botones no hacen nada.
         Dim f = Abre(Ventana.AlmCatFamilias)
+        Assert.Empty(Columna(Grid(f), 1))
+        For Each Boton In {"btnNuevo", "btnModificar", "btnBorrar"}
+            Clic(f, Boton)
+        Next
+        f.Close()
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI007DEP (Departamento, Descripcion) VALUES (1, 'ABARROTES'), (2, 'BEBIDAS'), (3, 'CARNES')")
+        Ejecuta(BaseDeDatos, "INSERT INTO AVI008FAM (Departamento, Familia, Descripcion) VALUES (1, 1, 'ACEITES'), (2, 1, 'AGUAS'), (2, 2, 'JUGOS')")
+        f = Abre(Ventana.AlmCatFamilias)
         Dim Departamentos = Controles(Of ComboBox)(f)(0)
         Assert.Equal({"ACEITES"}, Columna(Grid(f), 1))
         Departamentos.SelectedIndex = 1
@@ -113,6 +120,11 @@ Public Class CatalogosTests
         Clic(f, "btnNuevo")
         Assert.Equal({"AGUAS", "JUGOS", "REFRESCOS"}, Columna(Grid(f), 1))
         Assert.Equal({"1", "2", "3"}, Columna(Grid(f), 0))
+        ' Un departamento sin familias: Modificar y Borrar no hacen nada.
+        Departamentos.SelectedIndex = 2
+        Assert.Empty(Columna(Grid(f), 1))
+        Clic(f, "btnModificar")
+        Clic(f, "btnBorrar")
         f.Close()
     End Sub
 
