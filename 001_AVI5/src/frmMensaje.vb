@@ -13,10 +13,11 @@ Public Class frmMensaje
     Public WriteOnly Property SaldoPorPagarR() As Decimal
         Set(ByVal vSPPR As Decimal)
             pSPPR = vSPPR
-            ' Zero or negative balances leave the box untouched, so only positive amounts are
-            ' shown.
+            ' Zero or negative balances clear the box, so only positive amounts are shown.
             If pSPPR > 0 Then
                 txtSXPR.Text = Format(pSPPR, MascaraDeMoneda)
+            Else
+                txtSXPR.Text = ""
             End If
         End Set
     End Property
@@ -27,6 +28,8 @@ Public Class frmMensaje
             pSPPH = vSPPH
             If pSPPH > 0 Then
                 txtSXPH.Text = Format(pSPPH, MascaraDeMoneda)
+            Else
+                txtSXPH.Text = ""
             End If
         End Set
     End Property
@@ -37,6 +40,8 @@ Public Class frmMensaje
             pSPPF = vSPPF
             If pSPPF > 0 Then
                 txtSXPF.Text = Format(pSPPF, MascaraDeMoneda)
+            Else
+                txtSXPF.Text = ""
             End If
         End Set
     End Property
@@ -47,6 +52,8 @@ Public Class frmMensaje
             pSPCR = vSPCR
             If pSPCR > 0 Then
                 txtSXCR.Text = Format(pSPCR, MascaraDeMoneda)
+            Else
+                txtSXCR.Text = ""
             End If
         End Set
     End Property
@@ -57,6 +64,8 @@ Public Class frmMensaje
             pSPCH = vSPCH
             If pSPCH > 0 Then
                 txtSXCH.Text = Format(pSPCH, MascaraDeMoneda)
+            Else
+                txtSXCH.Text = ""
             End If
         End Set
     End Property
@@ -67,6 +76,8 @@ Public Class frmMensaje
             pSPCF = vSPCF
             If pSPCF > 0 Then
                 txtSXCF.Text = Format(pSPCF, MascaraDeMoneda)
+            Else
+                txtSXCF.Text = ""
             End If
         End Set
     End Property

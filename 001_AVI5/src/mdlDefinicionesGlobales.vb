@@ -33,12 +33,11 @@ Module mdlDefinicionesGlobales
     Public Const MascaraMoneda = "$###,###,###,##0.00"
     Public Const MascaraFechaAMD = "yyyy-MM-dd"
     ''' <summary>
-    ''' "hh" is the 12-hour clock with no AM/PM marker, so 13:05:09 and 01:05:09 both show as
-    ''' "01:05:09".
+    ''' "HH" is the 24-hour clock, so 13:05:09 shows as "13:05:09".
     ''' </summary>
-    Public Const MascaraHoraHMS = "hh:mm:ss"
+    Public Const MascaraHoraHMS = "HH:mm:ss"
 
-    Public Declare Ansi Function GetVolumeInformation Lib "Kernel32" Alias "GetVolumeInformationA" (ByVal lpRootPathName As String, ByVal lpVolumeNameBuffer As System.Text.StringBuilder, ByVal nVolumeNameSize As Long, ByVal lpVolumeSerialNumber As Long, ByVal lpMaximumComponentLength As Long, ByVal lpFileSystemFlags As Long, ByVal lpFileSystemNameBuffer As System.Text.StringBuilder, ByVal nFileSystemNameSize As Long) As Long
+    Public Declare Ansi Function GetVolumeInformation Lib "Kernel32" Alias "GetVolumeInformationA" (ByVal lpRootPathName As String, ByVal lpVolumeNameBuffer As System.Text.StringBuilder, ByVal nVolumeNameSize As Integer, ByRef lpVolumeSerialNumber As Integer, ByRef lpMaximumComponentLength As Integer, ByRef lpFileSystemFlags As Integer, ByVal lpFileSystemNameBuffer As System.Text.StringBuilder, ByVal nFileSystemNameSize As Integer) As Integer
 
     Public Structure RegMatriz : Dim rm_Descripcion As String : End Structure
     ''' <summary>

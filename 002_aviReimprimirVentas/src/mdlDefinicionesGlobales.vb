@@ -24,9 +24,9 @@ Module mdlDefinicionesGlobales
     Public Const MascaraFechaAMD As String = "yyyy-MM-dd"
     Public Const MascaraFechaAMDD As String = "yyyy/MM/dd"
     ''' <summary>
-    ''' "hh" is a 12-hour clock with no AM/PM marker, so 13:05 prints as 01:05:00.
+    ''' "HH" is the 24-hour clock, so 13:05 prints as 13:05:00.
     ''' </summary>
-    Public Const MascaraHoraHMS As String = "hh:mm:ss"
+    Public Const MascaraHoraHMS As String = "HH:mm:ss"
     
     ''' <summary>
     ''' Overwritten from the form's properties every time the note report is generated.
