@@ -545,7 +545,8 @@ ProcesaSistema:
         Dim Resultado As Integer = 1
         Dim oAccesarBdD As New clsAVI5.clsAccesarBdD
         Dim gResultado As String = ""
-        Dim cnxConString As String = "Database=ControlBELTAVEL; Uid=sa; Pwd=<PASSWORD>;Server=licencias.example,35777"
+        ' La conexion al servidor de versiones viene de AVI5.exe.config (ConexionDeVersiones).
+        Dim cnxConString As String = System.Configuration.ConfigurationManager.AppSettings("ConexionDeVersiones")
         Dim rsData As SqlClient.SqlDataReader
         Dim MajorPart As Integer = 0
         Dim MinorPart As Integer = 0
@@ -594,7 +595,7 @@ ProcesaSistema:
                         If IsNumeric(rsData("BuildPart")) Then BuildPart = rsData("BuildPart")
                         If IsNumeric(rsData("PrivatePart")) Then PrivatePart = rsData("PrivatePart")
                     End If
-                    If MajorPart > myVersionMayor Or MinorPart > myVersionMenor Or BuildPart > myVersionBuild Or PrivatePart > myVersionPrivada Then
+                    If New Version(MajorPart, MinorPart, BuildPart, PrivatePart) > New Version(myVersionMayor, myVersionMenor, myVersionBuild, myVersionPrivada) Then
                         ' Actualizacion disponible
                         LinkDeDescarga = rsData("LinkDeDescarga").ToString.Trim
                         ArchivoDeDescarga = rsData("ArchivoDeDescarga").ToString.Trim
