@@ -100,14 +100,13 @@ Partial Public Class mdiAVI5
 
         If mError = DialogResult.OK Then
             Try
-                ' The path is saved before the image is loaded. If the file cannot be loaded, the
-                ' setting still holds that path, the exception is swallowed, and the current
-                ' background stays as it was.
-                Call SaveSetting("AVI5", "CNFG", "PapelTapiz", ofd.FileName)
+                ' The path is saved only once the image has loaded. If the file cannot be loaded,
+                ' the setting and the current background stay as they were.
                 Me.BackgroundImage = Bitmap.FromFile(ofd.FileName)
+                Call SaveSetting("AVI5", "CNFG", "PapelTapiz", ofd.FileName)
                 Me.BackgroundImageLayout = ImageLayout.Zoom
             Catch ex As Exception
-
+                MsgBox("No se pudo cargar la imagen " & ofd.FileName & ".", MsgBoxStyle.Exclamation, "PAPEL TAPIZ")
             End Try
         End If
     End Sub
