@@ -148,6 +148,7 @@ Public Class frmDomicilioDeEntrega
                 MsgBox("No se actualizó el domicilio de entrega. Notifique a su Administrador de sistemas.")
             End If
         End If
+        drLeer.Close()
 
         ' Hides rather than closes, so the caller keeps the instance and the values set through
         ' its properties.
@@ -168,6 +169,7 @@ Public Class frmDomicilioDeEntrega
                     MsgBox("No se eliminó el domicilio de entrega. Notifique a su Administrador de sistemas.")
                 End If
             End If
+            drLeer.Close()
         End If
         ' Hides in every case, including when the user answers No, so the dialog never stays open
         ' after Eliminar.

@@ -72,6 +72,7 @@ Public Class frmNotaDeVenta
                 .tbObservaciones.Text = drDom("Observaciones").ToString.Trim
             End With
         End If
+        drDom.Close()
         fDomi.ShowDialog(Me)
         Enabled = True ' Con Mono, un dialogo que termina con Hide deja deshabilitada a su dueña.
         fDomi.Dispose()

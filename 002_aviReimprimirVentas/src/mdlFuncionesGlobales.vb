@@ -73,6 +73,7 @@ Module mdlFuncionesGlobales
             ' value counts as 0.
             dSaldoTotal = IIf(IsNumeric(drSaldoCliente("Total Cobrado")), drSaldoCliente("Total Cobrado"), 0)
         End If
+        drSaldoCliente.Close()
         '
         '  localizamos la informacion del cliente para completar la asignacion de la venta
         '
@@ -126,6 +127,7 @@ Module mdlFuncionesGlobales
         Else
             bResultado = False
         End If
+        drClientes.Close()
 
         Return bResultado
     End Function
