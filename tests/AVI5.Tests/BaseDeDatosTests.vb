@@ -40,7 +40,7 @@ Public Class BaseDeDatosTests
         Assert.Equal(0, AVI5.mdlAVI5.VerificaAccesoABaseDeDatos())
 
         ' Sin instancia guardada, al abrirla y cancelar el servidor sigue siendo el guardado.
-        Vistas = Responder(Paso("Base de Datos", Sub(d) CType(d.Controls.Find("BtnCancelar", True)(0), Button).PerformClick()),
+        Vistas = Responder(Paso("Base de Datos", Sub(d) Clic(d, "BtnCancelar")),
                            Paso("AVI5"), Paso("Base de Datos", Sub(d) d.Close()))
         Dim g As New AVI5.frmBaseDeDatos
         g.ShowDialog()
