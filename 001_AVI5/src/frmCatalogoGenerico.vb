@@ -187,7 +187,7 @@ Public Class frmCatalogoGenerico
         tbBuscar.BackColor = Control.DefaultBackColor
     End Sub
 
-    Private Sub frmCatalogos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmCatalogoGenerico_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         '   End    ó 1 (numpad1), entonces movimientos
         ' Home(Pos) ó 7,(Num Lock desactivado y 7)

@@ -1,6 +1,6 @@
 ' ***********************************************************************
 '
-'	frmCatalogos
+'	frmCatalogoGenerico1
 '
 ' ***********************************************************************
 
@@ -111,7 +111,7 @@ Public Class frmCatalogoGenerico1
         tbBuscar.BackColor = System.Drawing.Color.Yellow
     End Sub
 
-    Private Sub frmCatalogos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmCatalogoGenerico1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             ' These codes are Keys values: 35 is End and 97 is NumPad1, so both go to the last
             ' page. 36 is Home and 103 is NumPad7, so both go to the first page.
@@ -191,7 +191,7 @@ Public Class frmCatalogoGenerico1
         End If
     End Sub
 
-    Private Sub frmCatalogos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmCatalogoGenerico1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim lNivel1 As String = pNivel1.Trim
 
         ' Only "AVI007DEP" sets a caption; any other value keeps the designer text.
@@ -233,7 +233,7 @@ Public Class frmCatalogoGenerico1
         gRenglon = e.RowIndex
     End Sub
 
-    Private Sub cbConcepto_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbNivel1.SelectedIndexChanged
+    Private Sub cbNivel1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbNivel1.SelectedIndexChanged
         ' This skips the reload while the combo is being filled. The flag is already false when
         ' InicializarCombos selects index 0, so that selection does trigger a reload.
         If LlenandoCombos = False Then

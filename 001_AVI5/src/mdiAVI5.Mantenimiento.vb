@@ -70,7 +70,7 @@ Partial Public Class mdiAVI5
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub HerConfCAcceso_Click(sender As Object, e As EventArgs) Handles HerConCAcceso.Click
+    Private Sub HerConCAcceso_Click(sender As Object, e As EventArgs) Handles HerConCAcceso.Click
         Me.Cursor = Cursors.WaitCursor
         Dim Validacion As Integer = 0
         ' The configuration file next to the executable decides the path: when it exists,

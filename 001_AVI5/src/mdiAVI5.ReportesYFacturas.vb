@@ -534,12 +534,7 @@ Partial Public Class mdiAVI5
 #End Region
 
 #Region "Menu Terceros - Bancos - Reportes"
-    ''' <summary>
-    ''' The method name does not match the menu item. The Handles clause binds it to
-    ''' TerBanReporteDeBancos.Click, so renaming the method keeps the wiring, but renaming the menu
-    ''' item requires updating this clause.
-    ''' </summary>
-    Private Sub TerBanReportes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TerBanReporteDeBancos.Click
+    Private Sub TerBanReporteDeBancos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TerBanReporteDeBancos.Click
         Me.Cursor = Cursors.WaitCursor
         With New frmRptGeneralPorClasificacion
             .Text = "Reporte de Bancos"
