@@ -436,7 +436,7 @@ Public Class frmCatalogoGenerico
     ''' loaded.
     ''' </summary>
     Private Sub tbBuscar_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tbBuscar.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             BuscarInformacion()
         End If
     End Sub
@@ -461,7 +461,7 @@ Public Class frmCatalogoGenerico
     ''' with 4 pages becomes 4, and 0 becomes 1.
     ''' </summary>
     Private Sub tbPagina_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tbPagina.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Dim miPagina As Integer = 0
             Dim miPaginas As Integer = 0
             If IsNumeric(Me.tbPagina.Text) Then
@@ -521,9 +521,10 @@ Public Class frmCatalogoGenerico
     End Sub
 
     ''' <summary>
-    ''' Opens the maintenance screen for pTabla with Registro 0 and ProcesoDeOperacion 2. This
-    ''' method uses 2; ClickEnBotonModificar uses 3 and ClickEnBotonBorrar uses 4. The dialog is
-    ''' modal, so the reload after it runs only once the screen is closed.
+    ''' Opens the maintenance screen for pTabla with Registro 0 and ProcesoDeOperacion
+    ''' AgregandoRegistro; ClickEnBotonModificar uses ModificandoRegistro and ClickEnBotonBorrar
+    ''' BorrandoRegistro. The dialog is modal, so the reload after it runs only once the screen is
+    ''' closed.
     ''' </summary>
     Private Sub ClickEnBotonNuevo()
         Dim lRegistro As Integer = 0
@@ -537,7 +538,7 @@ Public Class frmCatalogoGenerico
                             .BaseDeDatos = pBDD
                             .NombreDeUsuario = gUsuario
                             .Registro = 0
-                            .ProcesoDeOperacion = 2
+                            .ProcesoDeOperacion = AgregandoRegistro
                             .InicializarControl()
                         End With
                         .WindowState = FormWindowState.Normal
@@ -556,7 +557,7 @@ Public Class frmCatalogoGenerico
                             .BaseDeDatos = pBDD
                             .NombreDeUsuario = gUsuario
                             .Registro = 0
-                            .ProcesoDeOperacion = 2
+                            .ProcesoDeOperacion = AgregandoRegistro
                             .InicializarControl()
                         End With
                         .WindowState = FormWindowState.Normal
@@ -573,7 +574,7 @@ Public Class frmCatalogoGenerico
                             .BaseDeDatos = pBDD
                             .NombreDeUsuario = gUsuario
                             .Registro = 0
-                            .ProcesoDeOperacion = 2
+                            .ProcesoDeOperacion = AgregandoRegistro
                             .InicializarControl()
                         End With
                         .WindowState = FormWindowState.Normal
@@ -590,7 +591,7 @@ Public Class frmCatalogoGenerico
                             .BaseDeDatos = pBDD
                             .NombreDeUsuario = gUsuario
                             .Registro = 0
-                            .ProcesoDeOperacion = 2
+                            .ProcesoDeOperacion = AgregandoRegistro
                             .InicializarControl()
                         End With
                         .WindowState = FormWindowState.Normal
@@ -607,7 +608,7 @@ Public Class frmCatalogoGenerico
                             .BaseDeDatos = pBDD
                             .NombreDeUsuario = gUsuario
                             .Registro = 0
-                            .ProcesoDeOperacion = 2
+                            .ProcesoDeOperacion = AgregandoRegistro
                             .InicializarControl()
                         End With
                         .WindowState = FormWindowState.Normal
@@ -624,7 +625,7 @@ Public Class frmCatalogoGenerico
                             .BaseDeDatos = pBDD
                             .NombreDeUsuario = gUsuario
                             .Registro = 0
-                            .ProcesoDeOperacion = 2
+                            .ProcesoDeOperacion = AgregandoRegistro
                             .InicializarControl()
                         End With
                         .WindowState = FormWindowState.Normal
@@ -643,7 +644,7 @@ Public Class frmCatalogoGenerico
                             .BaseDeDatos = pBDD
                             .NombreDeUsuario = gUsuario
                             .Registro = 0
-                            .ProcesoDeOperacion = 2
+                            .ProcesoDeOperacion = AgregandoRegistro
                             .InicializarControl()
                         End With
                         .WindowState = FormWindowState.Normal
@@ -675,7 +676,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 3
+                                .ProcesoDeOperacion = ModificandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -693,7 +694,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 3
+                                .ProcesoDeOperacion = ModificandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -711,7 +712,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 3
+                                .ProcesoDeOperacion = ModificandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -729,7 +730,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 3
+                                .ProcesoDeOperacion = ModificandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -747,7 +748,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 3
+                                .ProcesoDeOperacion = ModificandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -765,7 +766,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 3
+                                .ProcesoDeOperacion = ModificandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -785,7 +786,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 3
+                                .ProcesoDeOperacion = ModificandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -821,8 +822,9 @@ Public Class frmCatalogoGenerico
     End Sub
 
     ''' <summary>
-    ''' Follows the same rules as ClickEnBotonModificar but passes ProcesoDeOperacion 4. SATMoneda
-    ''' has no case here, matching its disabled Borrar button.
+    ''' Follows the same rules as ClickEnBotonModificar but passes ProcesoDeOperacion
+    ''' BorrandoRegistro. SATMoneda has no case here, matching its disabled Borrar button.
+
     ''' </summary>
     Private Sub ClickEnBotonBorrar()
         Dim lRegistro As Integer = 0
@@ -839,7 +841,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 4
+                                .ProcesoDeOperacion = BorrandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -857,7 +859,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 4
+                                .ProcesoDeOperacion = BorrandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -875,7 +877,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 4
+                                .ProcesoDeOperacion = BorrandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -893,7 +895,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 4
+                                .ProcesoDeOperacion = BorrandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -911,7 +913,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 4
+                                .ProcesoDeOperacion = BorrandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -929,7 +931,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 4
+                                .ProcesoDeOperacion = BorrandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal
@@ -949,7 +951,7 @@ Public Class frmCatalogoGenerico
                                 .BaseDeDatos = pBDD
                                 .NombreDeUsuario = gUsuario
                                 .Registro = lRegistro
-                                .ProcesoDeOperacion = 4
+                                .ProcesoDeOperacion = BorrandoRegistro
                                 .InicializarControl()
                             End With
                             .WindowState = FormWindowState.Normal

@@ -113,21 +113,19 @@ Public Class frmCatalogoGenerico1
 
     Private Sub frmCatalogoGenerico1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
-            ' These codes are Keys values: 35 is End and 97 is NumPad1, so both go to the last
-            ' page. 36 is Home and 103 is NumPad7, so both go to the first page.
-            Case 35, 97
+            ' End and NumPad1 go to the last page, Home and NumPad7 to the first page.
+            Case Keys.End, Keys.NumPad1
                 AccionTeclaFin()
 
-            Case 36, 103
+            Case Keys.Home, Keys.NumPad7
                 AccionTeclaInicio()
 
-            ' This group includes Left (37) and NumPad4 (100). The next group includes Right (39)
-            ' and NumPad6 (102).
-            Case 34, 37, 100, 105
+            Case Keys.PageDown, Keys.Left, Keys.NumPad4, Keys.NumPad9
                 AccionFlechaIzquierda()
 
-            Case 33, 39, 102, 99
+            Case Keys.PageUp, Keys.Right, Keys.NumPad6, Keys.NumPad3
                 AccionFlechaDerecha()
+
 
             Case Keys.Enter
                 AccionTeclaIntro(True)
@@ -148,7 +146,7 @@ Public Class frmCatalogoGenerico1
 
         ' On Enter the typed page is clamped to the range 1 to the page count before loading. For
         ' example, 9 with 4 pages becomes 4, and 0 or non-numeric text becomes 1.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Dim lPagina As Integer = 0
             Dim lPaginas As Integer = 0
 
@@ -186,7 +184,7 @@ Public Class frmCatalogoGenerico1
     End Sub
 
     Private Sub tbBuscar_KeyPress(sender As Object, e As KeyPressEventArgs) Handles tbBuscar.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             BuscarInformacion()
         End If
     End Sub
@@ -525,9 +523,9 @@ Public Class frmCatalogoGenerico1
                 frmMantFamilias.UcFamilias1.BaseDeDatos = pBDD
                 frmMantFamilias.UcFamilias1.NombreDeUsuario = gNombre
                 frmMantFamilias.UcFamilias1.Nivel1 = ArrNivel1(cbNivel1.SelectedIndex)
-                ' Nuevo sends Registro 0 with ProcesoDeOperacion 2.
+                ' Nuevo sends Registro 0 with ProcesoDeOperacion AgregandoRegistro.
                 frmMantFamilias.UcFamilias1.Registro = 0
-                frmMantFamilias.UcFamilias1.ProcesoDeOperacion = 2
+                frmMantFamilias.UcFamilias1.ProcesoDeOperacion = AgregandoRegistro
                 frmMantFamilias.UcFamilias1.InicializarControl()
 
                 frmMantFamilias.ShowDialog()
@@ -551,7 +549,7 @@ Public Class frmCatalogoGenerico1
                 ' The record id is taken from column dgv_Id of the row last entered (gRenglon),
                 ' not necessarily the row that has focus when the button is clicked.
                 frmMantFamilias.UcFamilias1.Registro = CInt(dgvRegistros.Item(dgv_Id, gRenglon).Value)
-                frmMantFamilias.UcFamilias1.ProcesoDeOperacion = 3
+                frmMantFamilias.UcFamilias1.ProcesoDeOperacion = ModificandoRegistro
                 frmMantFamilias.UcFamilias1.InicializarControl()
 
                 frmMantFamilias.ShowDialog()
@@ -574,7 +572,7 @@ Public Class frmCatalogoGenerico1
                 frmMantFamilias.UcFamilias1.NombreDeUsuario = gNombre
                 frmMantFamilias.UcFamilias1.Nivel1 = ArrNivel1(cbNivel1.SelectedIndex)
                 frmMantFamilias.UcFamilias1.Registro = CInt(dgvRegistros.Item(dgv_Id, gRenglon).Value)
-                frmMantFamilias.UcFamilias1.ProcesoDeOperacion = 4
+                frmMantFamilias.UcFamilias1.ProcesoDeOperacion = BorrandoRegistro
                 frmMantFamilias.UcFamilias1.InicializarControl()
 
                 frmMantFamilias.ShowDialog()
@@ -609,7 +607,7 @@ Public Class frmCatalogoGenerico1
 
             For Row = 0 To dgvRegistros.Rows.Count - 1
                 Try
-                    If dgvRegistros.Item(1, Row).Value.Contains(tbBuscar.Text.Trim) Then
+                    If dgvRegistros.Item(dgv_Descripcion, Row).Value.Contains(tbBuscar.Text.Trim) Then
                         dgvRegistros.Rows(Row).Visible = True
                     Else
                         ' DataGridView will not hide the row that holds the current cell, so the
