@@ -104,7 +104,7 @@ Public Class frmBaseDeDatos
 
     Private Sub btnSeleccionar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnSeleccionar.Click
         Dim ReturnStr As String = ""
-        Dim miClase As New clsAVI5.clsAccesarBdD
+        Dim oAccesarBdD As New clsAVI5.clsAccesarBdD
 
         Me.Cursor = Cursors.AppStarting
 
@@ -141,7 +141,7 @@ Public Class frmBaseDeDatos
 
         Try
             ' Server already holds the new value here, so a failed test leaves it changed.
-            ReturnStr = miClase.PruebaDeComunicacion(BaseDeDatos, Server)
+            ReturnStr = oAccesarBdD.PruebaDeComunicacion(BaseDeDatos, Server)
             If ReturnStr = "OK" Then
                 MsgBox("Prueba de comunicaciones correcta.", MsgBoxStyle.Information, "PRUEBA DE COMUNICACIONES")
 

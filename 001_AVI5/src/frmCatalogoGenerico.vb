@@ -226,7 +226,7 @@ Public Class frmCatalogoGenerico
         Me.Cursor = Cursors.WaitCursor
         Application.DoEvents()
         Dim lPaginaPosicionarse As Integer = 0
-        Dim lTotalDeRegistros As Integer = 0
+        Dim lTotalDePaginas As Integer = 0
 
         Dim lParamCampos As Object = Nothing
         Dim lParamCondiciones As Object = Nothing
@@ -246,12 +246,13 @@ Public Class frmCatalogoGenerico
         ArmaCamposParaConsulta(lParamCampos, lParamCondiciones, lParamOrdenadoPor)
 
         oAccBDD.ProcesarCatalogo(pSRV, pBDD, pTabla, lParamCampos, lParamCondiciones, lParamOrdenadoPor, dgvRegistros,
-                    lPaginaPosicionarse, lTamañoDePagina, lTotalDeRegistros)
+                    lPaginaPosicionarse, lTamañoDePagina, lTotalDePaginas)
 
-        ' tbPaginas shows the value left in lTotalDeRegistros after ProcesarCatalogo. The paging
-        ' code treats that value as the last page number.
+        ' tbPaginas shows the page count that ProcesarCatalogo leaves in lTotalDePaginas. The
+        ' paging code treats that value as the last page number.
+
         Me.tbPagina.Text = lPaginaPosicionarse
-        Me.tbPaginas.Text = lTotalDeRegistros
+        Me.tbPaginas.Text = lTotalDePaginas
 
         Me.Cursor = Cursors.Default
         Application.DoEvents()
@@ -265,7 +266,7 @@ Public Class frmCatalogoGenerico
         Me.Cursor = Cursors.WaitCursor
         Application.DoEvents()
         Dim lPaginaPosicionarse As Integer = 1
-        Dim lTotalDeRegistros As Integer = 0
+        Dim lTotalDePaginas As Integer = 0
 
         Dim lParamCampos As Object = Nothing
         Dim lParamCondiciones As Object = Nothing
@@ -277,10 +278,10 @@ Public Class frmCatalogoGenerico
         ArmaCamposParaConsulta(lParamCampos, lParamCondiciones, lParamOrdenadoPor)
 
         oAccBDD.ProcesarCatalogo(pSRV, pBDD, pTabla, lParamCampos, lParamCondiciones, lParamOrdenadoPor, dgvRegistros,
-                    lPaginaPosicionarse, lTamañoDePagina, lTotalDeRegistros)
+                    lPaginaPosicionarse, lTamañoDePagina, lTotalDePaginas)
 
         Me.tbPagina.Text = lPaginaPosicionarse
-        Me.tbPaginas.Text = lTotalDeRegistros
+        Me.tbPaginas.Text = lTotalDePaginas
 
         Me.Cursor = Cursors.Default
         Application.DoEvents()
@@ -294,7 +295,7 @@ Public Class frmCatalogoGenerico
         Me.Cursor = Cursors.WaitCursor
         Application.DoEvents()
         Dim lPaginaPosicionarse As Integer = 0
-        Dim lTotalDeRegistros As Integer = 0
+        Dim lTotalDePaginas As Integer = 0
 
         Dim lParamCampos As Object = Nothing
         Dim lParamCondiciones As Object = Nothing
@@ -315,10 +316,10 @@ Public Class frmCatalogoGenerico
         ArmaCamposParaConsulta(lParamCampos, lParamCondiciones, lParamOrdenadoPor)
 
         oAccBDD.ProcesarCatalogo(pSRV, pBDD, pTabla, lParamCampos, lParamCondiciones, lParamOrdenadoPor, dgvRegistros,
-                    lPaginaPosicionarse, lTamañoDePagina, lTotalDeRegistros)
+                    lPaginaPosicionarse, lTamañoDePagina, lTotalDePaginas)
 
         Me.tbPagina.Text = lPaginaPosicionarse
-        Me.tbPaginas.Text = lTotalDeRegistros
+        Me.tbPaginas.Text = lTotalDePaginas
 
         Me.Cursor = Cursors.Default
         Application.DoEvents()
@@ -328,7 +329,7 @@ Public Class frmCatalogoGenerico
         Me.Cursor = Cursors.WaitCursor
         Application.DoEvents()
         Dim lPaginaPosicionarse As Integer = 0
-        Dim lTotalDeRegistros As Integer = 0
+        Dim lTotalDePaginas As Integer = 0
 
         Dim lParamCampos As Object = Nothing
         Dim lParamCondiciones As Object = Nothing
@@ -351,10 +352,10 @@ Public Class frmCatalogoGenerico
         ArmaCamposParaConsulta(lParamCampos, lParamCondiciones, lParamOrdenadoPor)
 
         oAccBDD.ProcesarCatalogo(pSRV, pBDD, pTabla, lParamCampos, lParamCondiciones, lParamOrdenadoPor, dgvRegistros,
-                    lPaginaPosicionarse, lTamañoDePagina, lTotalDeRegistros)
+                    lPaginaPosicionarse, lTamañoDePagina, lTotalDePaginas)
 
         Me.tbPagina.Text = lPaginaPosicionarse
-        Me.tbPaginas.Text = lTotalDeRegistros
+        Me.tbPaginas.Text = lTotalDePaginas
 
         Me.Cursor = Cursors.Default
         Application.DoEvents()
@@ -364,7 +365,7 @@ Public Class frmCatalogoGenerico
         Me.Cursor = Cursors.WaitCursor
         Application.DoEvents()
         Dim lPaginaPosicionarse As Integer = 0
-        Dim lTotalDeRegistros As Integer = 0
+        Dim lTotalDePaginas As Integer = 0
 
         Dim lParamCampos As Object = Nothing
         Dim lParamCondiciones As Object = Nothing
@@ -377,13 +378,13 @@ Public Class frmCatalogoGenerico
         lPaginaPosicionarse += 1
 
         If IsNumeric(tbPaginas.Text) Then
-            Integer.TryParse(tbPaginas.Text, lTotalDeRegistros)
+            Integer.TryParse(tbPaginas.Text, lTotalDePaginas)
         End If
 
         ' With page 3 of 3 the step gives 4, which is lowered back to 3. If tbPaginas is 0 or not
         ' numeric, the clamp gives page 0.
-        If lPaginaPosicionarse > lTotalDeRegistros Then
-            lPaginaPosicionarse = lTotalDeRegistros
+        If lPaginaPosicionarse > lTotalDePaginas Then
+            lPaginaPosicionarse = lTotalDePaginas
         End If
 
         GroupBox1.Visible = True
@@ -392,10 +393,10 @@ Public Class frmCatalogoGenerico
         ArmaCamposParaConsulta(lParamCampos, lParamCondiciones, lParamOrdenadoPor)
 
         oAccBDD.ProcesarCatalogo(pSRV, pBDD, pTabla, lParamCampos, lParamCondiciones, lParamOrdenadoPor, dgvRegistros,
-                    lPaginaPosicionarse, lTamañoDePagina, lTotalDeRegistros)
+                    lPaginaPosicionarse, lTamañoDePagina, lTotalDePaginas)
 
         Me.tbPagina.Text = lPaginaPosicionarse
-        Me.tbPaginas.Text = lTotalDeRegistros
+        Me.tbPaginas.Text = lTotalDePaginas
 
         Me.Cursor = Cursors.Default
         Application.DoEvents()

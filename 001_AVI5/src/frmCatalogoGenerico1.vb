@@ -100,10 +100,10 @@ Public Class frmCatalogoGenerico1
 
     Private Sub dgvRegistros_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvRegistros.EditingControlShowing
         ' Cell editing is upper-cased to match tbBuscar, which is upper-case in the designer.
-        Dim validar As TextBox = TryCast(e.Control, TextBox)
+        Dim tbCelda As TextBox = TryCast(e.Control, TextBox)
 
-        If validar IsNot Nothing Then
-            validar.CharacterCasing = CharacterCasing.Upper
+        If tbCelda IsNot Nothing Then
+            tbCelda.CharacterCasing = CharacterCasing.Upper
         End If
     End Sub
 

@@ -94,11 +94,11 @@ Partial Public Class mdiAVI5
     End Sub
     ' Abre una ventana para establecer una imagen como papel tapiz de fondo del sistema
     Private Sub HerConSTapiz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HerConSTapiz.Click
-        Dim mError As DialogResult
+        Dim Respuesta As DialogResult
 
-        mError = ofd.ShowDialog
+        Respuesta = ofd.ShowDialog
 
-        If mError = DialogResult.OK Then
+        If Respuesta = DialogResult.OK Then
             Try
                 ' The path is saved only once the image has loaded. If the file cannot be loaded,
                 ' the setting and the current background stay as they were.
@@ -385,8 +385,8 @@ Partial Public Class mdiAVI5
     '	En esta función enviamos al Servidor el documento PDF que corresponde a los documentos Timbrados con PPD con Complemento
     ' ======================================================================
     Private Sub SubirFacturasPPD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SubirFacturasPPD.Click
-        Dim sngFolio As Object = Nothing
-        Dim Cta As Integer = 0
+        Dim Credito As Object = Nothing
+        Dim NumeroDeAbono As Integer = 0
         Dim pNombrePDF As String = ""
         Dim pArchivoPDF As String = ""
         Dim pNombreXML As String = ""
@@ -394,11 +394,11 @@ Partial Public Class mdiAVI5
         Dim pNombreCXML As String = ""
         Dim pArchivoCXML As String = ""
 
-        ' sngFolio is an Object, so the zero test and the later CInt go through late-bound
+        ' Credito is an Object, so the zero test and the later CInt go through late-bound
         ' conversion. Cancel returns an empty string, which fails IsNumeric and is rejected.
-        sngFolio = InputBox("Especifica el numero de credito.", "CREDITO", "0")
-        If IsNumeric(sngFolio) Then
-            If sngFolio = 0 Then
+        Credito = InputBox("Especifica el numero de credito.", "CREDITO", "0")
+        If IsNumeric(Credito) Then
+            If Credito = 0 Then
                 MsgBox("No ha especificado un credito valido.", MsgBoxStyle.Exclamation, "ACCESO DENEGADO")
                 Exit Sub
             End If
@@ -407,39 +407,39 @@ Partial Public Class mdiAVI5
             Exit Sub
         End If
         Try
-            Cta = InputBox("Especifica el NUMERO DE ABONO.", "NUMERO DE ABONO", "0")
+            NumeroDeAbono = InputBox("Especifica el NUMERO DE ABONO.", "NUMERO DE ABONO", "0")
         Catch ex As Exception
 
         End Try
-        If Cta = 0 Then
+        If NumeroDeAbono = 0 Then
             MsgBox("No ha especificado un NUMERO DE ABONO valido.", MsgBoxStyle.Exclamation, "ACCESO DENEGADO")
             Exit Sub
         End If
         ' ================================================================
         '	Obtenemos el documento si es que lo hay
         ' ================================================================
-        Dim oOpenFileDialog1 As New OpenFileDialog()
-        oOpenFileDialog1.Filter = "Archivos de Texto (*.pdf)|*.pdf"
-        oOpenFileDialog1.Title = "Seleccionar archivo PDF"
-        oOpenFileDialog1.ShowDialog()
-        If oOpenFileDialog1.FileName <> "" Then
-            pNombrePDF = oOpenFileDialog1.SafeFileName
-            pArchivoPDF = oOpenFileDialog1.FileName
+        Dim pDialogo As New OpenFileDialog()
+        pDialogo.Filter = "Archivos de Texto (*.pdf)|*.pdf"
+        pDialogo.Title = "Seleccionar archivo PDF"
+        pDialogo.ShowDialog()
+        If pDialogo.FileName <> "" Then
+            pNombrePDF = pDialogo.SafeFileName
+            pArchivoPDF = pDialogo.FileName
         End If
         ' FileName is cleared before the second dialog for the same reason as in the PUE upload.
         ' Here an unchosen file stays "" rather than Nothing.
-        oOpenFileDialog1.FileName = ""
-        oOpenFileDialog1.Filter = "Archivos de Texto (*.xml)|*.xml"
-        oOpenFileDialog1.Title = "Seleccionar archivo XML"
-        oOpenFileDialog1.ShowDialog()
-        If oOpenFileDialog1.FileName <> "" Then
-            pNombreXML = oOpenFileDialog1.SafeFileName
-            pArchivoXML = oOpenFileDialog1.FileName
+        pDialogo.FileName = ""
+        pDialogo.Filter = "Archivos de Texto (*.xml)|*.xml"
+        pDialogo.Title = "Seleccionar archivo XML"
+        pDialogo.ShowDialog()
+        If pDialogo.FileName <> "" Then
+            pNombreXML = pDialogo.SafeFileName
+            pArchivoXML = pDialogo.FileName
         End If
         ' ================================================================
         '	Guardamos en el servidor
         ' ================================================================
-        Call EnviarFacturasPPDAlServidor(BaseDeDatos, Server, CInt(sngFolio), Cta, pNombrePDF, pArchivoPDF, pNombreXML, pArchivoXML, pNombreCXML, pArchivoCXML)
+        Call EnviarFacturasPPDAlServidor(BaseDeDatos, Server, CInt(Credito), NumeroDeAbono, pNombrePDF, pArchivoPDF, pNombreXML, pArchivoXML, pNombreCXML, pArchivoCXML)
 
     End Sub
     ' ======================================================================

@@ -544,7 +544,7 @@ ProcesaSistema:
     Public Function VerificaAccesoABaseDeDatos(Optional ByRef LinkDeDescarga As String = "", Optional ByRef ArchivoDeDescarga As String = "") As Int32
         Dim Resultado As Integer = 1
         Dim oAccesarBdD As New clsAVI5.clsAccesarBdD
-        Dim gResultado As String = ""
+        Dim Respuesta As String = ""
         ' La conexion al servidor de versiones viene de AVI5.exe.config (ConexionDeVersiones).
         Dim cnxConString As String = System.Configuration.ConfigurationManager.AppSettings("ConexionDeVersiones")
         Dim rsData As SqlClient.SqlDataReader
@@ -567,8 +567,8 @@ ProcesaSistema:
         VersionAVI5 = myVersionMayor.ToString.Trim & "." & myVersionMenor.ToString.Trim & "." & myVersionBuild.ToString.Trim & "." & myVersionPrivada.ToString.Trim
 
         Try
-            gResultado = oAccesarBdD.PruebaDeComunicacion(BaseDeDatos, Server)
-            If gResultado = "" Then
+            Respuesta = oAccesarBdD.PruebaDeComunicacion(BaseDeDatos, Server)
+            If Respuesta = "" Then
                 MsgBox("No ha sido posible contactar con el servidor. Intente mas tarde.", MsgBoxStyle.Critical, "ERROR DE COMUNICACION")
             Else
                 Resultado = 0
