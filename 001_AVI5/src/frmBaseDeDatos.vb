@@ -81,7 +81,7 @@ Public Class frmBaseDeDatos
 
         ' Every missing value gives the same message, and the boxes for missing values stay empty.
         If TipoDeError > 0 Then
-            MessageBox.Show(String.Format("No se encontró la clave 'HKEY_LOCAL_MACHINE\Software\BELTAVEL'."))
+            MessageBox.Show("No se encontró la clave 'HKEY_LOCAL_MACHINE\Software\BELTAVEL'.")
         End If
 
         '   Formar la ruta del Servidor

@@ -250,7 +250,6 @@ Public Class frmCatalogoGenerico
 
         ' tbPaginas shows the page count that ProcesarCatalogo leaves in lTotalDePaginas. The
         ' paging code treats that value as the last page number.
-
         Me.tbPagina.Text = lPaginaPosicionarse
         Me.tbPaginas.Text = lTotalDePaginas
 
@@ -403,9 +402,6 @@ Public Class frmCatalogoGenerico
     End Sub
 
     Private Sub AccionTeclaIntro(ByVal Esconder As Boolean)
-        Dim lAppConexion As Boolean = True
-        Dim lServidor As String = ""
-        Dim lBaseDeDatos As String = ""
     End Sub
 
     Private Sub dgvRegistros_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles dgvRegistros.PreviewKeyDown
@@ -528,7 +524,6 @@ Public Class frmCatalogoGenerico
     ''' closed.
     ''' </summary>
     Private Sub ClickEnBotonNuevo()
-        Dim lRegistro As Integer = 0
         If gRenglon >= 0 Then
             Select Case pTabla
                 Case "AVI007DEP"
@@ -825,7 +820,6 @@ Public Class frmCatalogoGenerico
     ''' <summary>
     ''' Follows the same rules as ClickEnBotonModificar but passes ProcesoDeOperacion
     ''' BorrandoRegistro. SATMoneda has no case here, matching its disabled Borrar button.
-
     ''' </summary>
     Private Sub ClickEnBotonBorrar()
         Dim lRegistro As Integer = 0

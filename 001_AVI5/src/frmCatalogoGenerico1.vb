@@ -126,7 +126,6 @@ Public Class frmCatalogoGenerico1
             Case Keys.PageUp, Keys.Right, Keys.NumPad6, Keys.NumPad3
                 AccionFlechaDerecha()
 
-
             Case Keys.Enter
                 AccionTeclaIntro(True)
 
@@ -190,10 +189,8 @@ Public Class frmCatalogoGenerico1
     End Sub
 
     Private Sub frmCatalogoGenerico1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim lNivel1 As String = pNivel1.Trim
-
         ' Only "AVI007DEP" sets a caption; any other value keeps the designer text.
-        Select Case lNivel1
+        Select Case pNivel1.Trim
             Case "AVI007DEP"
                 lblNivel1.Text = "DEPARTAMENTO"
         End Select
@@ -259,7 +256,6 @@ Public Class frmCatalogoGenerico1
     ' Arma también la condición, de acuerdo a la tabla.
     Private Sub ArmaCamposParaConsulta(ByRef Campos As String, ByRef Condiciones As String, ByRef OrdenadoPor As String)
         Dim lNivel1 As Integer = 0
-        Dim lTabla As String
         Dim lFamilia As Long = 0
 
         ' ArrNivel1 holds the department codes in the same order as the combo items, so the
@@ -268,8 +264,7 @@ Public Class frmCatalogoGenerico1
             lNivel1 = ArrNivel1(cbNivel1.SelectedIndex)
         End If
 
-        lTabla = pTabla
-        Select Case lTabla
+        Select Case pTabla
             Case "AVI008FAM"
                 Campos = "[Familia],[Descripcion],[Observaciones],[Usuario],[Fecha de actualizacion]"
 
@@ -305,17 +300,12 @@ Public Class frmCatalogoGenerico1
         Me.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
 
-        Dim lNivel1 As Integer = 0
         Dim lPagina As Integer = 1
         Dim lPaginas As Integer = 0
 
         Dim lCampos
         Dim lCondiciones
         Dim lOrdenadoPor
-
-        If cbNivel1.Text.Trim > "" Then
-            lNivel1 = ArrNivel1(cbNivel1.SelectedIndex)
-        End If
 
         GroupBox1.Visible = True
         GroupBox1.Enabled = True
@@ -337,17 +327,12 @@ Public Class frmCatalogoGenerico1
         Me.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
 
-        Dim lNivel1 As Integer = 0
         Dim lPagina As Integer = 0
         Dim lPaginas As Integer = 0
 
         Dim lCampos
         Dim lCondiciones
         Dim lOrdenadoPor
-
-        If cbNivel1.Text.Trim > "" Then
-            lNivel1 = CInt(cbNivel1.SelectedValue)
-        End If
 
         ' The last page is requested by using the page count as the page number.
         If IsNumeric(tbPaginas.Text) Then
@@ -376,17 +361,12 @@ Public Class frmCatalogoGenerico1
         Me.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
 
-        Dim lNivel1 As Integer = 0
         Dim lPagina As Integer = 0
         Dim lPaginas As Integer = 0
 
         Dim lCampos
         Dim lCondiciones
         Dim lOrdenadoPor
-
-        If cbNivel1.Text.Trim > "" Then
-            lNivel1 = CInt(cbNivel1.SelectedValue)
-        End If
 
         If IsNumeric(tbPagina.Text) Then
             Integer.TryParse(tbPagina.Text, lPagina)
@@ -417,17 +397,12 @@ Public Class frmCatalogoGenerico1
         Me.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
 
-        Dim lNivel1 As Integer = 0
         Dim lPagina As Integer = 0
         Dim lPaginas As Integer = 0
 
         Dim lCampos
         Dim lCondiciones
         Dim lOrdenadoPor
-
-        If cbNivel1.Text.Trim > "" Then
-            lNivel1 = CInt(cbNivel1.SelectedValue)
-        End If
 
         If IsNumeric(tbPagina.Text) Then
             Integer.TryParse(tbPagina.Text, lPagina)
@@ -460,9 +435,6 @@ Public Class frmCatalogoGenerico1
     End Sub
 
     Private Sub AccionTeclaIntro(Esconder As Boolean)
-        Dim lHacerDobleClic As Boolean = True
-        Dim lNombreDelCombo As String = ""
-        Dim lNombreDeLaColuna As String = ""
     End Sub
 
     Private Sub AccionPaginaEspecifica()
@@ -512,12 +484,9 @@ Public Class frmCatalogoGenerico1
     ''' again before InicializarControl and ShowDialog.
     ''' </summary>
     Private Sub ClickEnBotonNuevo()
-        Dim lTabla As String
-
         ' A family needs a department.
         If cbNivel1.SelectedIndex < 0 Then Exit Sub
-        lTabla = pTabla
-        Select Case lTabla
+        Select Case pTabla
             Case "AVI008FAM"
                 frmMantFamilias.UcFamilias1.Servidor = pSRV
                 frmMantFamilias.UcFamilias1.BaseDeDatos = pBDD
@@ -535,12 +504,9 @@ Public Class frmCatalogoGenerico1
     End Sub
 
     Private Sub ClickEnBotonModificar()
-        Dim lTabla As String
-
         ' gRenglon can be left from rows no longer shown, e.g. after a search with no rows.
         If gRenglon >= dgvRegistros.Rows.Count Then Exit Sub
-        lTabla = pTabla
-        Select Case lTabla
+        Select Case pTabla
             Case "AVI008FAM"
                 frmMantFamilias.UcFamilias1.Servidor = pSRV
                 frmMantFamilias.UcFamilias1.BaseDeDatos = pBDD
@@ -561,11 +527,8 @@ Public Class frmCatalogoGenerico1
     End Sub
 
     Private Sub ClickEnBotonBorrar()
-        Dim lTabla As String
-
         If gRenglon >= dgvRegistros.Rows.Count Then Exit Sub
-        lTabla = pTabla
-        Select Case lTabla
+        Select Case pTabla
             Case "AVI008FAM"
                 frmMantFamilias.UcFamilias1.Servidor = pSRV
                 frmMantFamilias.UcFamilias1.BaseDeDatos = pBDD

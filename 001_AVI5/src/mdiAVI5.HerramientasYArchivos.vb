@@ -118,8 +118,6 @@ Partial Public Class mdiAVI5
         objColor.AllowFullOpen = False
         objColor.ShowHelp = True
 
-        Me.BackColor = Me.BackColor
-
         If Not (objColor.ShowDialog() = DialogResult.OK) Then Exit Sub
 
         Me.BackColor = objColor.Color

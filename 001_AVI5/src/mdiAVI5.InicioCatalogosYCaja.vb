@@ -83,24 +83,6 @@ Partial Public Class mdiAVI5
                         'Forzar cierre desde Consola como falso
                         CierreDesdeConsola = False
 
-                        Dim mayor As Integer = 0
-                        Dim nenor As Integer = 0
-                        Dim fbold As Integer = 0
-                        Dim fprivp As Integer = 0
-
-                        If (IsNumeric(FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location).FileMajorPart)) Then
-                            mayor = CInt(FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location).FileMajorPart)
-                        End If
-                        If (IsNumeric(FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location).FileMinorPart)) Then
-                            nenor = CInt(FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location).FileMinorPart)
-                        End If
-                        If (IsNumeric(FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location).FileBuildPart)) Then
-                            fbold = CInt(FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location).FileBuildPart)
-                        End If
-                        If (IsNumeric(FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location).FilePrivatePart)) Then
-                            fprivp = CInt(FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location).FilePrivatePart)
-                        End If
-
                         Autentificando = True
                     End If
 
@@ -265,7 +247,6 @@ Partial Public Class mdiAVI5
 
         Dim FrmForma As frmCaja
         Dim ds As DataSet = Nothing
-        Dim rsAux As System.Data.SqlClient.SqlDataReader = Nothing
         Dim Titulo As Object = Nothing
         Dim UsuarioAutorizado As Boolean = False
         ' The fixed yyyy-MM-dd pattern keeps the date sent independent of the machine's regional
@@ -400,13 +381,7 @@ Partial Public Class mdiAVI5
         'Cambiar el cursor por Wait Cursor
         Me.Cursor = Cursors.WaitCursor
 
-        Dim rsAux As System.Data.SqlClient.SqlDataReader = Nothing
-        Dim ManejoEnPuntos As Boolean
         Dim FrmForma As New frmCotizador
-
-        ' The quoter always runs without the points system, unlike the register, which receives
-        ' ManejaSistemaDePuntos.
-        ManejoEnPuntos = False
 
         FrmForma.Visible = False
 
@@ -414,7 +389,9 @@ Partial Public Class mdiAVI5
         FrmForma.UcCotizador1.Servidor = Server
         FrmForma.UcCotizador1.BaseDeDatos = BaseDeDatos
         FrmForma.UcCotizador1.NombreDeUsuario = gNombre
-        FrmForma.UcCotizador1.ManejaSistemaDePuntos = ManejoEnPuntos
+        ' The quoter always runs without the points system, unlike the register, which receives
+        ' ManejaSistemaDePuntos.
+        FrmForma.UcCotizador1.ManejaSistemaDePuntos = False
 
         FrmForma.UcCotizador1.ImprimirHojaOTicket = CotizacionesEnHojaOTicket
 

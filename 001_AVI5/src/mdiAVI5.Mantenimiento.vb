@@ -388,8 +388,8 @@ Partial Public Class mdiAVI5
             .UcCancTickets1.NombreDeUsuario = gNombre.Trim()
             ' Ticket58 and Ticket80 are always opposite. Exactly one is True, chosen by
             ' Ticket5880.
-            .UcCancTickets1.Ticket58 = IIf(Ticket5880, True, False)
-            .UcCancTickets1.Ticket80 = IIf(Ticket5880, False, True)
+            .UcCancTickets1.Ticket58 = Ticket5880
+            .UcCancTickets1.Ticket80 = Not Ticket5880
             .UcCancTickets1.InicializarControl()
             .MdiParent = Me
             .WindowState = FormWindowState.Maximized

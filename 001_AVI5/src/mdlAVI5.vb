@@ -271,7 +271,7 @@ ProcesaSistema:
         End If
 
         ' Obtener WSLocal, para especificar si la conexion al servicio web es X local o en servidor
-        WSLocal = CBool(GetSetting("AVI5", "CNFG", "WSL", CBool(False)))
+        WSLocal = CBool(GetSetting("AVI5", "CNFG", "WSL", False))
 
         ' Determinar, en base al resultado, si ejecuta rutina de DEFINICION del ALMACEN y POS
         If Result > 0 Then
@@ -462,7 +462,6 @@ ProcesaSistema:
         ' Crear un archivo XML con la tabla de paises para Facturación !
         Dim fsArchivoXML As New Xml.XmlTextWriter(System.IO.Path.Combine(Application.StartupPath, "Paises.xml"), System.Text.Encoding.UTF8)
 
-        Dim IndiceDeRegistro As Integer = 0
         fsArchivoXML.Formatting = Xml.Formatting.None
         ' Passing False writes standalone="no" in the XML declaration.
         fsArchivoXML.WriteStartDocument(False)
@@ -489,7 +488,6 @@ ProcesaSistema:
         ' Crear un archivo XML con la tabla de estados para Facturación !
         Dim fsArchivoXML As New Xml.XmlTextWriter(System.IO.Path.Combine(Application.StartupPath, "Estados.xml"), System.Text.Encoding.UTF8)
 
-        Dim IndiceDeRegistro As Integer = 0
         fsArchivoXML.Formatting = Xml.Formatting.None
         fsArchivoXML.WriteStartDocument(False)
         fsArchivoXML.WriteStartElement("Estados")
@@ -532,7 +530,6 @@ ProcesaSistema:
     End Sub
 
     Sub MuestraMensaje(ByVal Mensaje As String, ByVal MensajeInformativo As Boolean, ByVal NumeroDeMensaje As Integer)
-        Dim Resultado As Integer = 0
         MsgBox(Mensaje, If(MensajeInformativo, MsgBoxStyle.Information, MsgBoxStyle.Exclamation), "MENSAJE")
 
     End Sub
