@@ -36,16 +36,16 @@ Module mdlFuncionesGlobales
         If drSaldoCliente.HasRows Then
             drSaldoCliente.Read()
             Dim dSaldo As Decimal = 0
-            Dim dLDAN As Decimal = 0
-            Dim dLPNC As Decimal = 0
+            Dim dLimiteDeNotificacion As Decimal = 0
+            Dim dLimiteDeNegacion As Decimal = 0
             '-------------------------------------------------------------
             '  Obtenemos los limites de adeudo
             '
             If IsNumeric(drSaldoCliente("Saldo")) Then
                 dSaldo = drSaldoCliente("Saldo")
             End If
-            If IsNumeric(drSaldoCliente("Limite para notificacion de adeudo")) Then dLDAN = drSaldoCliente("Limite para notificacion de adeudo")
-            If IsNumeric(drSaldoCliente("Limite para negacion de credito")) Then dLPNC = drSaldoCliente("Limite para negacion de credito")
+            If IsNumeric(drSaldoCliente("Limite para notificacion de adeudo")) Then dLimiteDeNotificacion = drSaldoCliente("Limite para notificacion de adeudo")
+            If IsNumeric(drSaldoCliente("Limite para negacion de credito")) Then dLimiteDeNegacion = drSaldoCliente("Limite para negacion de credito")
 
             '--------------------------------------------------------------
             '   Calculo de la alerta
@@ -55,14 +55,14 @@ Module mdlFuncionesGlobales
             ' balance of 1500 gives "R" with a denial limit of 1000 and "Y" with a denial limit of
             ' 2000 and a notification limit of 500.
             If dSaldo > 0 Then
-                If dLPNC > 0 Then
-                    If dSaldo >= dLPNC Then
+                If dLimiteDeNegacion > 0 Then
+                    If dSaldo >= dLimiteDeNegacion Then
                         Alerta = "R" & dSaldo.ToString.Trim
                     End If
                 End If
                 If Alerta = "W" Then
-                    If dLDAN > 0 Then
-                        If dSaldo >= dLDAN Then
+                    If dLimiteDeNotificacion > 0 Then
+                        If dSaldo >= dLimiteDeNotificacion Then
                             Alerta = "Y" & dSaldo.ToString.Trim
                         End If
                     End If
