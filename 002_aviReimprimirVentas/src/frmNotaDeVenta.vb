@@ -81,10 +81,7 @@ Public Class frmNotaDeVenta
     End Sub
 
     Public Sub GenerarReporteNotaDeVenta()
-        Dim iResultado As Integer = 0
         Dim sArchivoOrigen As String = ""
-        Dim oImpresora As New PrinterSettings
-        Dim sImpresoraPredeterminada As String = oImpresora.PrinterName
 
         ' Copies this form's values into the shared module fields, overwriting whatever an earlier
         ' caller left there.
@@ -101,11 +98,10 @@ Public Class frmNotaDeVenta
             MsgBox("No se encuentra el archivo " & sArchivoOrigen & " necesario para generar el reporte.", MsgBoxStyle.Critical, "ARCHIVO NO ENCONTRADO")
             ' When the file is missing, an error box is shown and the method returns without
             ' showing the form.
-            iResultado = 10
             Exit Sub
         End If
 
-        Dim DSet As New DataSet
+        Dim DSet As DataSet
         Dim oDSTicket As New clsDSTicket
         DSet = oDSTicket.DSNota(ALM, CJA, OPE)
         Dim objRptNota As New CrystalDecisions.CrystalReports.Engine.ReportDocument
