@@ -179,7 +179,7 @@ Partial Public Class mdiAVI5
         Dim mAPagarHoy As Decimal = 0
         Dim mPorPagarFuturo As Decimal = 0
         Dim nPorCobrarRetrazado As Decimal = 0
-        Dim nAPagarHoy As Decimal = 0
+        Dim nACobrarHoy As Decimal = 0
         Dim nPorCobrarFuturo As Decimal = 0
         Dim dtsEstadoDeCuentaCXP As DataSet = Nothing
         Dim dtsEstadoDeCuentaCXC As DataSet = Nothing
@@ -218,7 +218,7 @@ Partial Public Class mdiAVI5
                 ' the same TotalPorPagar... and TotalAPagarHoy column names as the payables table.
                 If .Tables("Resumen").Rows.Count > 0 Then
                     If IsNumeric(.Tables("Resumen").Rows(0)("TotalPorPagarRetrazado")) Then nPorCobrarRetrazado = CDec(.Tables("Resumen").Rows(0)("TotalPorPagarRetrazado"))
-                    If IsNumeric(.Tables("Resumen").Rows(0)("TotalAPagarHoy")) Then nAPagarHoy = CDec(.Tables("Resumen").Rows(0)("TotalAPagarHoy"))
+                    If IsNumeric(.Tables("Resumen").Rows(0)("TotalAPagarHoy")) Then nACobrarHoy = CDec(.Tables("Resumen").Rows(0)("TotalAPagarHoy"))
                     If IsNumeric(.Tables("Resumen").Rows(0)("TotalPorPagarFuturo")) Then nPorCobrarFuturo = CDec(.Tables("Resumen").Rows(0)("TotalPorPagarFuturo"))
                 End If
             End With
@@ -226,13 +226,13 @@ Partial Public Class mdiAVI5
             '	Avisar a los Usuarios si hay saldos por pagar o por cobrar
             ' ====================================================================
             If mPorPagarRetrazado > 0 Or mAPagarHoy > 0 Or mPorPagarFuturo > 0 Or _
-               nPorCobrarRetrazado > 0 Or nAPagarHoy > 0 Or nPorCobrarFuturo > 0 Then
+               nPorCobrarRetrazado > 0 Or nACobrarHoy > 0 Or nPorCobrarFuturo > 0 Then
                 With New frmMensaje
                     .SaldoPorPagarR = mPorPagarRetrazado
                     .SaldoPorPagarH = mAPagarHoy
                     .SaldoPorPagarF = mPorPagarFuturo
                     .SaldoPorCobrarR = nPorCobrarRetrazado
-                    .SaldoPorCobrarH = nAPagarHoy
+                    .SaldoPorCobrarH = nACobrarHoy
                     .SaldoPorCobrarF = nPorCobrarFuturo
                     .ShowDialog(Me)
                 End With
